@@ -1,0 +1,8 @@
+Namespace QuadaFen
+Module Misc
+
+    Public Class ThreadColorTypes
+    End Class
+
+End Module
+End Namespace

@@ -1,0 +1,6 @@
+Namespace SettingsList
+Public Class SettingsList
+    Inherits PropertyGrid
+
+End Class
+End Namespace

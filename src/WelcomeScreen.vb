@@ -1,0 +1,5 @@
+Namespace QuadaFen
+Public Class WelcomeScreen
+
+End Class
+End Namespace
