@@ -411,7 +411,7 @@ Partial Public Class CanvasControl
         Return New PointF(FreehandPoints(0).X, FreehandPoints(0).Y)
     End Function
 
-    Private Sub MyDocument_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MyDocument_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The canvas origin is the control's centre, and mouse positions are measured from it. It
         ' must be set before the first draw.
         CanvasStartX = CSng(Me.Width / 2)
@@ -420,20 +420,19 @@ Partial Public Class CanvasControl
         DrawJustObjects(True)
     End Sub
 
-    Private Sub Me_Move(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Me_Move(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Move
         Try
-            ' Redraws through the current document's canvas. Exceptions are swallowed so a move
-            ' never fails.
-            StartUp.MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
+            ' Exceptions are swallowed so a move never fails.
+            DrawJustObjects(True)
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub Me_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Me_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         Try
 
             ' Exceptions are swallowed so a resize never fails.
-            StartUp.MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
+            DrawJustObjects(True)
 
 
         Catch ex As Exception
@@ -441,7 +440,7 @@ Partial Public Class CanvasControl
         End Try
     End Sub
 
-    Private Sub MyDocument_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub MyDocument_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         DragUpPoint = New PointF(e.X, e.Y)
         CurrentMousePoint = New PointF(e.X, e.Y)
         ' Converts pixels to canvas units. With origin 400 and zoom 2, mouse X 500 becomes 50.

@@ -187,18 +187,18 @@ Partial Public Class CanvasControl
         DrawJustObjects(True)
     End Sub
 
-    Private Sub MyDocument_MouseWheel(sender As Object, e As MouseEventArgs)
+    Private Sub MyDocument_MouseWheel(sender As Object, e As MouseEventArgs) Handles MyBase.MouseWheel
         StartUp.MyTopForm.UpdateMouseWheel(e.Delta)
     End Sub
 
-    Private Sub CanvasControl_Enter(sender As Object, e As EventArgs)
+    Private Sub CanvasControl_Enter(sender As Object, e As EventArgs) Handles MyBase.Enter
         IsInCanvasControl = True
     End Sub
 
-    Private Sub CanvasControl_Leave(sender As Object, e As EventArgs)
+    Private Sub CanvasControl_Leave(sender As Object, e As EventArgs) Handles MyBase.Leave
         IsInCanvasControl = False
     End Sub
-    Private Sub CanvasControl_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub CanvasControl_MouseDown(sender As Object, e As MouseEventArgs) Handles MyBase.MouseDown
         DragDownPoint = New PointF(e.X, e.Y)
     End Sub
 End Class

@@ -93,8 +93,8 @@ Module DSTModule
                 ' OutputEDR is False.
                 MyNewStream = System.IO.File.OpenWrite(out2(0))
 
-                ' The counting pass writes nothing and only fills st and co, so the header can be
-                ' written ahead of the records.
+                ' The counting pass writes nothing and only fills st, co and the extents, so the header
+                ' can be written ahead of the records.
                 DoStitchToFile(MyGraphicObjects, newout, negx, posx, negy, posy, st, co, True, MyHoopNumber, MyNewStream)
 
                 ' The name is the file name up to its first dot, padded or cut to 16 characters.
@@ -276,6 +276,7 @@ Module DSTModule
 
                         End If
 
+                        FindMinMax(MyStichLinelist(jj), negy, posy, negx, posx)
                         ' Y is kept negated so the next delta uses the same flipped axis.
                         lastx = MyStichLinelist(jj).X
                         lasty = -CInt(MyStichLinelist(jj).Y)
@@ -364,6 +365,7 @@ Module DSTModule
 
                     End If
 
+                    FindMinMax(MyGraphic.StichLinePoints(jj), negy, posy, negx, posx)
                     lastx = MyGraphic.StichLinePoints(jj).X
                     lasty = -CInt(MyGraphic.StichLinePoints(jj).Y)
                 Next

@@ -43,6 +43,7 @@ namespace QuadaFen
         public float TotalAngle;
         public float AngleBetween;
         public int ArcOrCenter;
+        public enum ArcCenterSelection { Arc, Center }
     }
 
     [Serializable()]

@@ -51,7 +51,7 @@ namespace QuadaFen
 
         public float ImageScale = 1;
 
-        public bool ShowImage = true;
+        public bool ShowImage = false;
 
         public int ProgWidth = 100;
 
@@ -336,7 +336,7 @@ namespace QuadaFen
         public GraphicsPath MainPathFlattened = new GraphicsPath();  //Begin the flattened path
 
         [NonSerialized()]
-        public GraphicsPath StitchPath = new GraphicsPath();  //Begin the stitch path
+        public GraphicsPath StichPath = new GraphicsPath();  //Begin the stitch path
 
         [NonSerialized()]
         public List<GraphicsPath> StitchPathList = new List<GraphicsPath>();
@@ -360,7 +360,7 @@ namespace QuadaFen
         public bool PathNeedsUpdate = false;
 
         [NonSerialized()]
-        public bool StitchesNeedUpdate = false;
+        public bool StichesNeedUpdate = false;
 
         [NonSerialized()]
         public bool StitchesPathNeedUpdate = false;
@@ -372,10 +372,10 @@ namespace QuadaFen
         public List<int> FigureOutsideEndpoints = new List<int>();
 
         [NonSerialized()]
-        public GraphicsPath StitchStartPath = new GraphicsPath();  //Begin the transformed path
+        public GraphicsPath StichStartPath = new GraphicsPath();  //Begin the transformed path
 
         [NonSerialized()]
-        public GraphicsPath StitchEndPath = new GraphicsPath();  //Begin the transformed path
+        public GraphicsPath StichEndPath = new GraphicsPath();  //Begin the transformed path
 
         [NonSerialized()]
         public List<StitchPointProperties> StitchLineInfo = new List<StitchPointProperties>();
@@ -497,7 +497,7 @@ namespace QuadaFen
         {
             MainPath = new GraphicsPath();  //Begin the path
             MainPathFlattened = new GraphicsPath();  //Begin the flattened path
-            StitchPath = new GraphicsPath();  //Begin the stitch path
+            StichPath = new GraphicsPath();  //Begin the stitch path
             StitchPathList = new List<GraphicsPath>();
             StitchPathPenList = new List<Pen>();
             HandlePath = new List<GraphicsPath>();  //Begin the handle path
@@ -505,11 +505,11 @@ namespace QuadaFen
             StichObjectTransformed = new GraphicsPath();  //Begin the transformed path
             JumpPath = new GraphicsPath();  //Begin the transformed path
             PathNeedsUpdate = false;
-            StitchesNeedUpdate = false;
+            StichesNeedUpdate = false;
             FigureInsideEndpoints = new List<int>();
             FigureOutsideEndpoints = new List<int>();
-            StitchStartPath = new GraphicsPath();  //Begin the transformed path
-            StitchEndPath = new GraphicsPath();  //Begin the transformed path
+            StichStartPath = new GraphicsPath();  //Begin the transformed path
+            StichEndPath = new GraphicsPath();  //Begin the transformed path
             StitchLineInfo = new List<StitchPointProperties>();
             SectionPath = new List<GraphicsPath>();
             BoundingBoxHandlePath = new List<GraphicsPath>();
@@ -520,6 +520,7 @@ namespace QuadaFen
         /// Resets the style settings to fixed defaults. Geometry such as PathPoints, the ID and
         /// child objects are not touched.
         /// </summary>
+        public void SetToDefaults() { SetToDefaults(ColorNumber, Color); }
         public void SetToDefaults(int MyColorNumber, Color MyColor)
         {
             ColorNumber = MyColorNumber;
@@ -879,7 +880,7 @@ namespace QuadaFen
         public int AppliqueStep;
         public int ColorNumber;
         public string Comments;
-        public StitchPointProperties(int MySectionID, int MyStitchType, bool MyIsMiddle, bool MyIsStart, bool MyIsEnd, int MyAppliqueStep, int MyColorNumber, string MyComments)
+        public StitchPointProperties(int MySectionID, int MyStitchType, bool MyIsMiddle, bool MyIsStart, bool MyIsEnd, int MyAppliqueStep, int MyColorNumber, string MyComments = "")
         {
             SectionID = MySectionID;
             StitchType = MyStitchType;

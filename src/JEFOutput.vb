@@ -164,7 +164,7 @@ jump1:
 		binaryWriteInt(file, width / 2)
 		binaryWriteInt(file, height / 2)
 		'write design box
-		If width / 2 < 550 And height / 2 < 555 Then
+		If width / 2 < 550 And height / 2 < 550 Then
 			binaryWriteInt(file, 550 - (width / 2))
 			binaryWriteInt(file, 550 - (height / 2))
 			binaryWriteInt(file, 550 - (width / 2))
@@ -295,7 +295,6 @@ jump1:
 
 		binaryWriteInt(file, StitchCount + threadCount + 1)
 		file.Position = file.Length
-		MsgBox(StitchCount)
 	End Sub
 
 	''' <summary>

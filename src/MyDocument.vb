@@ -260,7 +260,7 @@ Public Class MyDocument
                         Case "FitToLine"
                             MyGraphic.FitToLine = e.ChangedItem.Value
 
-                        Case "TextSpacing"
+                        Case "SpacingAuto"
                             MyGraphic.TextSpacingAuto = e.ChangedItem.Value
                         Case "TextStartOffset"
                             MyGraphic.TextStartOffset = e.ChangedItem.Value

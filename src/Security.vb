@@ -7,6 +7,12 @@ Namespace QuadaFen
 Module Security
     Public MyKeyValue As String = "PLACEHOLDER_KEY!"
     Public MyIVValue As String = "PLACEHOLDER_IV!!"
+    ' 0 trial, 1 released, 2 upgrade build; LicenseMode 0, 2, 3, 5 and 6 block the exports.
+    Public Const VersionIsTrialReleasedUpgrade As Integer = 1
+    Public LicenseMode As Integer
+    Public LicensedDate As String = ""
+    Public UpgradeDate As String
+    Public EngineeringMode As Boolean = False
 
 
     Function encrypt(ByVal stuff As String) As String

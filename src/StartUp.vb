@@ -26,6 +26,15 @@ Module StartUp
         GetDefaultsData(CommonApplicationDataFolderLocation + "\" + DefaultsFileName)
         GetDefaultsFile(CommonApplicationDataFolderLocation + "\" + "DefaultGraphic.stich")
         SetUpSpecialFolders()
+        MyTopForm.FillColorPalette()
+    End Sub
+
+    ''' <summary>Guards the grid settings against zero and hands the hoop to objects made from now on.</summary>
+    Sub SetHoopSettingsForNewGraphics()
+        Using Guard As New CanvasControl
+            Guard.MakeSureAppSettingsAreNotZero()
+        End Using
+        Dim HoopDefaults As New SetHoopSettingsForNewGraphic(AppSettings)
     End Sub
 
     Sub EndProgram()
@@ -285,6 +294,7 @@ Module StartUp
         If AppSettings.CalibrationValue = 0 Then
             AppSettings.CalibrationValue = 254
         End If
+        SetHoopSettingsForNewGraphics()
 
         If EngineeringMode = True Then
             MyTopForm.CreateNewDocument()
@@ -305,6 +315,8 @@ Module StartUp
             AppSettings = Bin.Deserialize(FS)
             FS.Close()
 
+        Catch e As FileNotFoundException
+            ' First start: the built-in defaults stand until EndProgram saves them.
         Catch e As Exception
 
             MsgBox(e.Message)
@@ -345,6 +357,7 @@ Module StartUp
             DefaultFileGraphicObject = Bin.Deserialize(FS)
             FS.Close()
 
+        Catch e As FileNotFoundException
         Catch e As Exception
 
             MsgBox(e.Message)

@@ -1,0 +1,355 @@
+Imports System.Threading
+
+Public Class StartTests
+    ' Runs Act once a form of type T is open (e.g. inside a modal loop), as a user would.
+    Private Shared Sub WhenOpen(Of T As Form)(Act As Action(Of T), Optional Match As Func(Of T, Boolean) = Nothing)
+        Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler Tick.Tick, Sub()
+                                  Dim F = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(X) X.Visible AndAlso (Match Is Nothing OrElse Match(X)))
+                                  If F Is Nothing Then Return
+                                  Tick.Stop()
+                                  Act(F)
+                              End Sub
+        Tick.Start()
+    End Sub
+
+    ' The program's default instance of TopForm (My.Forms.TopForm); Existing gives Nothing instead of making one.
+    Private Shared Function DefaultTopForm(Optional Existing As Boolean = False) As TopForm
+        Dim Forms = GetType(TopForm).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        If Existing Then Return Forms.GetType.GetField("m_TopForm").GetValue(Forms)
+        Return Forms.GetType.GetProperty("TopForm").GetValue(Forms)
+    End Function
+
+    ' The folders the build ships beside the program (xunit runs a shadow copy of it).
+    Shared Sub New()
+        For Each Folder In {"FillPatterns", "Lettering", "StitchPatterns"}
+            IO.Directory.CreateDirectory(IO.Path.Combine(ApplicationDirectoryPath, Folder))
+        Next
+    End Sub
+
+    ' The main window as the program creates it; its Load runs the start.
+    Private Shared Function Started() As TopForm
+        Dim F = DefaultTopForm()
+        If Not F.Visible Then
+            WhenOpen(Of WelcomeScreen)(Sub(W) W.ContinueButton.PerformClick())
+            F.Show()
+        End If
+        Return F
+    End Function
+
+    Private Shared Function NewCanvas() As CanvasControl
+        Started().CreateNewDocument()
+        Return MyNewCurrentDocument.MyCanvasControl
+    End Function
+
+    Private Shared Function AddLine(C As CanvasControl, ParamArray Xy() As Single) As GraphicOject
+        C.CreateNewGraphObject()
+        For i = 0 To Xy.Length - 1 Step 2
+            C.AddPointsToCurrentGraphic(New PointF(Xy(i), Xy(i + 1)))
+        Next
+        Dim G = C.MyCurrentGraphObject
+        C.MyGraphicObjects.Add(G)
+        C.MyCurrentGraphObject = Nothing
+        G.Selected = True
+        Return G
+    End Function
+
+    <Fact>
+    Public Sub ProgramStartsWithWelcomeThenMainWindowAndKeepsASettingForTheNextStart()
+        Dim Grid As Boolean
+        If DefaultTopForm(True) IsNot Nothing Then DefaultTopForm(True).Close()
+        For Run = 1 To 2
+            Dim Welcomed = False, Palette = 0, Hoop As Single = 0
+            MyTopForm = Nothing
+            WhenOpen(Of WelcomeScreen)(Sub(W)
+                                           Welcomed = MyTopForm Is Nothing
+                                           W.ContinueButton.PerformClick()
+                                       End Sub)
+            WhenOpen(Of TopForm)(Sub(F)
+                                     Palette = F.TableLayoutPanel1.Controls.Count
+                                     Assert.Same(DefaultTopForm(True), MyTopForm)
+                                     Hoop = New GraphicOject().MultiHoop(0).Width
+                                     If Run = 1 Then F.GridLinesMenu.Checked = Not F.GridLinesMenu.Checked
+                                     Grid = F.GridLinesMenu.Checked
+                                     F.Close()
+                                 End Sub, Function(X) X Is MyTopForm)
+            Dim Entry = GetType(TopForm).Assembly.EntryPoint
+            Entry.Invoke(Nothing, If(Entry.GetParameters.Length = 0, Nothing, {New String() {}}))
+            Assert.True(Welcomed)
+            Assert.Equal(64, Palette)
+            Assert.True(Hoop > 0)
+        Next
+        Dim Stored As New IO.FileStream(CommonApplicationDataFolderLocation & "\" & DefaultsFileName, IO.FileMode.Open)
+        Assert.Equal(Grid, CType(New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(Stored), ApplicationSettings).Defaults.ShowGridLines)
+        Stored.Close()
+    End Sub
+
+    <Fact>
+    Public Sub NoKeyOrAMadeUpKeyLeavesTheExportsBlocked()
+        Dim F = Started()
+        WriteRegistryKey("", "")
+        Using W As New WelcomeScreen
+            MyWelcomeScreen = W
+            W.Show()
+            Assert.Equal(3, LicenseMode)
+            WhenOpen(Of LicenseKeyForm)(Sub(K)
+                                            K.YourEmailTextBox.Text = "someone@example.com"
+                                            K.YourLicenseKeyTextBox.Text = "R20991231someone@example.com"
+                                            K.ActivateButton.PerformClick()
+                                        End Sub)
+            W.EnterKeyButton.PerformClick()
+            Assert.Equal(5, LicenseMode)
+            Assert.StartsWith("Your email address or key is not entered correctly", W.LicenseLabel.Text)
+        End Using
+        Using W As New WelcomeScreen
+            W.Show()
+            Assert.Equal(5, LicenseMode)
+        End Using
+        Dim Refusal As String = Nothing
+        WhenOpen(Of Form)(Sub(Box)
+                              Refusal = Box.GetType.Name
+                              Box.Close()
+                          End Sub, Function(X) X.Modal)
+        F.DSTPlusEDRTajimaMenu.PerformClick()
+        Assert.Contains("MessageBox", Refusal)
+        WriteRegistryKey("", "")
+    End Sub
+
+    <Fact>
+    Public Sub ModeEntriesUncheckTheLastToolAndSetTheirModeKeepingTheSelection()
+        Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 100, 0)
+        Dim Entries As (Action, String, ToolStripItem())() = {(AddressOf F.SelectingItems, "Selecting", {F.SelectMenu}), (AddressOf F.UnSelectingItems, "UnSelecting", {F.UnselectMenu}),
+                       (AddressOf F.ModifyPoints, "ModifyPoints", {F.ModifyPointsMenu, F.EditPointsQuickMenu}), (AddressOf F.MoveGraphic, "MoveGraphic", {F.MoveGraphicMenu}),
+                       (AddressOf F.ScaleUsingTwoPoints, "ScaleUsingTwoPoints", {F.ScaleUsingTwoPointsMenu, F.ScaleUsingTwoPointsTabletButton}),
+                       (AddressOf F.FreeRotate, "FreeRotate", {F.FreeRotateMenu, F.RotateUsingTwoPointsTabletButton}), (AddressOf F.DeleteLine, "DeleteLine", {F.DeleteLineOrCurveBeforeMenu}),
+                       (AddressOf F.AddLineBefore, "AddLineBefore", {F.AddLineBeforeMenu}), (AddressOf F.AddCurveBefore, "AddCurveBefore", {F.AddCurveBeforeMenu})}
+        For Each E In Entries
+            F.AlignPointY()
+            E.Item1()
+            Assert.Equal(E.Item2, C.CurrentMode)
+            Assert.All(E.Item3, Sub(Item) Assert.True(CType(Item, Object).Checked, E.Item2))
+            Assert.False(F.AlignPointYMenu.Checked)
+        Next
+        Assert.True(G.Selected)
+    End Sub
+
+    <Fact>
+    Public Sub DeselectToolBoxesWorksWithoutADocumentAndKeepsTheDisplayToggles()
+        Dim F = Started()
+        MyNewCurrentDocument = Nothing
+        F.LineMenu.Checked = True
+        Dim Grid = F.GridLinesMenu.Checked
+        F.DeselectToolBoxes()
+        Assert.False(F.LineMenu.Checked)
+        Assert.Equal(Grid, F.GridLinesMenu.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub EndingADrawingAddsItOnlyWithTwoPointsAndCanStartTheNextWithTheSameTool()
+        Dim F = Started(), C = NewCanvas()
+        F.DoneDrawingAddGraphicToList()
+        F.CurveButtonMode()
+        C.AddPointsToCurrentGraphic(New PointF(0, 0))
+        C.AddPointsToCurrentGraphic(New PointF(50, 50))
+        Dim Drawn = C.MyCurrentGraphObject
+        F.DoneAddgraphicToListAndStartANewGraphic()
+        Assert.Same(Drawn, C.MyGraphicObjects.Single)
+        Assert.NotSame(Drawn, C.MyCurrentGraphObject)
+        Assert.True(F.CurveMenu.Checked)
+        Assert.Equal("Creating", C.CurrentMode)
+        C.AddPointsToCurrentGraphic(New PointF(9, 9))
+        F.DoneDrawingAddGraphicToList()
+        Assert.Single(C.MyGraphicObjects)
+        Assert.Equal("Selecting", C.CurrentMode)
+    End Sub
+
+    <Fact>
+    Public Sub ColumnToolsStartOneColumnWithInsideAndOutsideChildren()
+        Dim F = Started(), C = NewCanvas()
+        F.LineColumnButtonMode()
+        Dim Column = C.MyCurrentGraphObject
+        Assert.Equal("CreatingColumn", C.CurrentMode)
+        Assert.True(F.LineColumnMenu.Checked)
+        Assert.Equal(2, Column.ChildGraphic.Count)
+        Assert.Equal(My.Resources.InsideCurveColumnEndPoint, F.InstructionStatusBar.Text)
+        F.CurveColumnButtonMode()
+        Assert.Same(Column, C.MyCurrentGraphObject)
+        Assert.True(F.CurveColumnMenu.Checked And Not F.LineColumnMenu.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub TabletButtonsFollowTheirMenus()
+        Dim F = Started()
+        For Each Shown In {True, False}
+            F.StichLinesMenu.Checked = Shown
+            F.UpdateShowHideStitchesMenu()
+            Assert.Same(If(Shown, F.ShowStitchesMenu, F.HideStitchesMenu).Image, F.ShowOrHideStitchesMenu.Image)
+            F.StitchDistanceGuideMarkerMenu.Checked = Shown
+            F.UpdateStitchMarkerQuickMenu()
+            Assert.Same(If(Shown, F.SnapToMarkerOnMenu, F.SnapToMarkerOffMenu).Image, F.SnapToMarkerQuickMenu.Image)
+        Next
+        Dim QuickEdit = F.QuickEditBoxMenu.Checked
+        F.QuickEditBoxTabletMenu.PerformClick()
+        Assert.Equal(Not QuickEdit, F.QuickEditBoxMenu.Checked)
+        Assert.Equal(Not QuickEdit, F.QuickEditBoxTabletMenu.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub PaletteClickLeavesOnlyTheClickedSwatchMarked()
+        Dim F = Started()
+        NewCanvas()
+        Dim Swatches = F.TableLayoutPanel1.Controls.OfType(Of ThreadColorControl).ToList
+        Swatches(3).PictureBox1.BorderStyle = BorderStyle.Fixed3D
+        F.ResetControls()
+        Assert.All(Swatches, Sub(S) Assert.Equal(BorderStyle.None, S.PictureBox1.BorderStyle))
+        Assert.Equal(getColorFromIndex(4), Swatches(3).BackColor)
+    End Sub
+
+    <Fact>
+    Public Sub ThreeDViewDrawsShadedStitchesOnABackgroundThread()
+        Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 300, 0)
+        C.UpdateUndoBuffer()
+        C.DrawJustObjects(True)
+        Application.DoEvents()
+        F.SetAndDraw3DView()
+        Assert.True(F.Play3DViewMovieThread.IsBackground)
+        F.Play3DViewMovieThread.Join()
+        Application.DoEvents()
+        Assert.True(F.ThreeDButton.Checked)
+        Dim Shot As New Bitmap(1, 1)
+        Graphics.FromImage(Shot).CopyFromScreen(C.PointToScreen(New Point(CInt(C.CanvasStartX + 150 * C.CurrentZoomValue), CInt(C.CanvasStartY) + 2)), Point.Empty, Shot.Size)
+        Assert.NotEqual(AppSettings.CanvasColor.ToArgb, Shot.GetPixel(0, 0).ToArgb)
+        F.Unset3DView()
+        Assert.False(F.ThreeDButton.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub MakeObjectWrapsTheSelectionAndExplodeObjectPutsItBackWhereTheObjectNowIs()
+        Dim F = Started(), C = NewCanvas()
+        AddLine(C, 10, 20, 60, 20)
+        AddLine(C, 10, 80, 60, 40)
+        F.MakeObject()
+        Dim O = C.MyGraphicObjects.Single
+        Assert.Equal("Object", O.TypeOfStichLine)
+        Assert.Equal({New PointF(10, 20), New PointF(60, 20), New PointF(60, 80), New PointF(10, 80)}, O.PathPoints)
+        Assert.Equal(2, O.ChildGraphic(0).ChildGraphic.Count)
+        O.PathPoints = O.PathPoints.Select(Function(P) New PointF(P.X + 5, P.Y - 5)).ToList
+        O.Selected = True
+        F.ExplodeObject()
+        Assert.Equal({New PointF(15, 15), New PointF(65, 15)}, C.MyGraphicObjects(0).PathPoints)
+        Assert.Equal({New PointF(15, 75), New PointF(65, 35)}, C.MyGraphicObjects(1).PathPoints)
+    End Sub
+
+    <Fact>
+    Public Sub SavingObjectChangesWritesTheEditBackAndClosesTheEditDocument()
+        Dim F = Started(), C = NewCanvas(), Original = MyNewCurrentDocument
+        AddLine(C, 0, 0, 50, 0)
+        AddLine(C, 0, 10, 50, 10)
+        F.MakeObject()
+        Original.EditObjectNow()
+        Dim Edit = MyNewCurrentDocument
+        Assert.True(Edit.EditingObject)
+        Edit.MyCanvasControl.MyGraphicObjects.RemoveAt(1)
+        F.SaveObjectChanges()
+        Assert.True(Edit.IsDisposed)
+        Assert.Same(Original, MyNewCurrentDocument)
+        Assert.Single(C.MyGraphicObjects(0).ChildGraphic(0).ChildGraphic)
+    End Sub
+
+    <Fact>
+    Public Sub ForceUpdateFlagsEveryGraphicAndChildForRebuilding()
+        Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 50, 0)
+        G.ChildGraphic.Add(New GraphicOject)
+        C.UpdateUndoBuffer()
+        G.PathNeedsUpdate = False
+        G.ChildGraphic(0).StichesNeedUpdate = False
+        F.ForceUpdate()
+        Assert.True(G.PathNeedsUpdate And G.ChildGraphic(0).StichesNeedUpdate)
+    End Sub
+
+    <Fact>
+    Public Sub NewTextAndFontLettersMoveToTheOrigin()
+        Dim F = Started(), C = NewCanvas()
+        AddLine(C, 30, -20, 70, -80)
+        Dim R As RectangleF
+        F.MoveObjectsToOrigin(True, True, 0, 0)
+        C.GetMaxRectangle(R)
+        Assert.Equal(0, R.Left, 3)
+        Assert.Equal(0, R.Bottom, 3)
+        C.MyGraphicObjects(0).PathPoints = {New PointF(30, -20), New PointF(70, -80)}.ToList
+        F.AddFontLetterNow("A", True, False)
+        Dim Letter = C.MyGraphicObjects.Single
+        Assert.Equal(("EmbroideryFont", "A"), (Letter.TypeOfStichLine, Letter.LetterID))
+        Assert.Equal({New PointF(0, -20), New PointF(40, -80)}, Letter.ChildGraphic.Single.PathPoints)
+    End Sub
+
+    <Fact>
+    Public Sub HoopSettingsSetTheGridAndTheHoopOfNewObjects()
+        Dim F = Started(), Width = AppSettings.Grid.Width
+        WhenOpen(Of HoopSettings)(Sub(H)
+                                      H.Boxes(0).Value = 200
+                                      H.OKButton.PerformClick()
+                                  End Sub)
+        F.SetHoopMenu.PerformClick()
+        Dim Until = Now.AddSeconds(5)
+        While AppSettings.Grid.Width <> 200 And Now < Until
+            Application.DoEvents()
+        End While
+        Dim Hoop = New GraphicOject().MultiHoop(0).Width
+        AppSettings.Grid.Width = Width
+        StartUp.SetHoopSettingsForNewGraphics()
+        Assert.Equal(200, Hoop)
+    End Sub
+
+    <Fact>
+    Public Sub CalibrationSetsTheValueTheHundredPercentZoomRestsOn()
+        Dim F = Started(), C = NewCanvas(), Old = AppSettings.CalibrationValue
+        WhenOpen(Of CalibrateScreenForm)(Sub(D)
+                                             D.LengthBox.Value = 150
+                                             D.OKButton.PerformClick()
+                                         End Sub)
+        F.CalibrateScreenToolStripMenuItem.PerformClick()
+        Dim Value = AppSettings.CalibrationValue
+        AppSettings.CalibrationValue = Old
+        Assert.Equal(500, Value, 3)
+        Assert.Equal(100 / 500, C.CurrentZoomValue, 5)
+    End Sub
+
+    <Fact>
+    Public Sub JumpDialogAnswersAutoOrManualAndStartsAnchorPoints()
+        Started()
+        Dim C = NewCanvas()
+        WhenOpen(Of EditJumpsForm)(Sub(D) D.AutoButton.PerformClick())
+        Assert.Equal("Auto", C.EditJumpStitches(Nothing, Nothing))
+        WhenOpen(Of EditJumpsForm)(Sub(D) D.AddAnchorPointsButton.PerformClick())
+        Assert.Equal("Manual", C.EditJumpStitches(Nothing, Nothing))
+        Assert.Equal("AddingJumpAnchorPoints", C.CurrentMode)
+        Assert.NotNull(C.MyCurrentGraphObject)
+    End Sub
+
+    <Fact>
+    Public Sub DefaultsTakeTheSelectedObjectForNewObjects()
+        Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 10, 0)
+        G.TypeOfStichLine = "Satin"
+        WhenOpen(Of DefaultsForm)(Sub(D)
+                                      D.UseSelectedButton.PerformClick()
+                                      D.CloseButton.PerformClick()
+                                  End Sub)
+        F.GraphicMenu.PerformClick()
+        C.CreateNewGraphObject()
+        DefaultFileGraphicObject.Clear()
+        Assert.Equal("Satin", C.MyCurrentGraphObject.TypeOfStichLine)
+    End Sub
+
+    <Fact>
+    Public Sub AboutBoxNamesTheProgramAndVersion()
+        Dim Text As String = Nothing
+        WhenOpen(Of AboutBox)(Sub(A)
+                                  Text = String.Join(" ", A.Controls.OfType(Of Label).Select(Function(L) L.Text))
+                                  A.Close()
+                              End Sub)
+        Started().AboutToolStripMenuItem.PerformClick()
+        Assert.Contains("QuadaFen", Text)
+        Assert.Contains(GetType(TopForm).Assembly.GetName.Version.ToString, Text)
+    End Sub
+End Class
