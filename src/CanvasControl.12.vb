@@ -461,11 +461,13 @@ Partial Public Class CanvasControl
                         End If
                     End If
             End Select
+            LeftMouseUp(e)
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            ' Receives raw pixel coordinates, not the transformed point.
-            RightMouseUp(e.Location.X, e.Location.Y)
+            ' RightMouseUp takes offsets from the top form's outer corner.
+            Dim MenuPoint As Point = PointToScreen(e.Location)
+            RightMouseUp(MenuPoint.X - StartUp.MyTopForm.Left, MenuPoint.Y - StartUp.MyTopForm.Top)
         End If
 
 

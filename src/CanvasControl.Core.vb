@@ -365,7 +365,6 @@ Partial Public Class CanvasControl
             MyCurrentGraphObject.SetToDefaults(N, getColorFromIndex(N))
             MyCurrentGraphObject.Opacity = 1
         End If
-        MyCurrentGraphObject.ShowImage = False
         MyCurrentGraphObject.PathNeedsUpdate = True
         MyCurrentGraphObject.StichesNeedUpdate = True
     End Sub

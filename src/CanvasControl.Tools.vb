@@ -11,16 +11,10 @@ Partial Public Class CanvasControl
     Public ToolFirstPoint, FreehandCentre As PointF
     Public FreehandLastTick As Integer
 
-    ''' <summary>
-    ''' The design point (0.1 mm) under a mouse position, as MyDocument_MouseUp computes it.
-    ''' </summary>
-    Private Function DesignPoint(ByVal e As MouseEventArgs) As PointF
-        Return New PointF((e.X - CanvasStartX) / CurrentZoomValue, (e.Y - CanvasStartY) / CurrentZoomValue)
-    End Function
-
     Private Sub ToolsMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown
         If e.Button <> MouseButtons.Left Then Exit Sub
-        Dim p As PointF = DesignPoint(e)
+        SetMousePoints(e.Location)
+        Dim p As PointF = If(CurrentMode = "Circle" Or CurrentMode = "Maze", CurrentSnapToGridTransformedMousePoint, CurrentTransformedMousePoint)
         Select Case CurrentMode
             Case "Freehand"
                 If MyCurrentGraphObject Is Nothing Or Not JustLayedDownFirstFreehandPoint Then Exit Sub
@@ -55,7 +49,8 @@ Partial Public Class CanvasControl
     ''' </summary>
     Private Sub ToolsMouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove
         If CurrentMode <> "Freehand" Or e.Button <> MouseButtons.Left Or MyCurrentGraphObject Is Nothing Or JustLayedDownFirstFreehandPoint Then Exit Sub
-        Dim p As PointF = DesignPoint(e), g As GraphicOject = MyCurrentGraphObject, Count As Integer = g.PathPoints.Count
+        SetMousePoints(e.Location)
+        Dim p As PointF = CurrentTransformedMousePoint, g As GraphicOject = MyCurrentGraphObject, Count As Integer = g.PathPoints.Count
         Dim Length As Single = Val(MyTopForm.FreehandLengthText.Text) * 10, Travel As Single = Distance(FreehandCentre, p)
         If MyTopForm.FreeHandByLengthMenu.Checked Then
             While Length > 0 AndAlso Distance(g.PathPoints.Last, p) >= Length

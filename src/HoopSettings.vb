@@ -10,7 +10,7 @@ Public Class HoopSettings
         FormBorderStyle = FormBorderStyle.FixedDialog
         MaximizeBox = False
         ClientSize = New Size(252, 250)
-        Dim Names() As String = {"Hoop width", "Hoop height", "Major division", "Minor division", "Snap distance", "Units", "Stitch guide marker"}
+        Dim Names() As String = {"Hoop width", "Hoop height", "Major division", "Minor division", "Snap distance", "Units (0 mm, 1 inch)", "Stitch guide marker"}
         For I As Integer = 0 To Names.Length - 1
             Controls.Add(New Label With {.Text = Names(I), .Location = New Point(10, 14 + 28 * I), .AutoSize = True})
             Boxes.Add(New NumericUpDown With {.Location = New Point(140, 10 + 28 * I), .Width = 100, .Maximum = 100000, .DecimalPlaces = If(I = 4, 1, 0)})

@@ -143,7 +143,7 @@ Module PesPECOutputModule
         Dim Bounds As Rectangle = StitchBlockGetBounds(pattern)
         binaryWriteShort(file, 0)
         binaryWriteShort(file, 20 + Stitches.Count)
-        file.Write({&H31, &HFF, &HF0}, 0, 3)
+        file.Write({&H0, &H31, &HFF, &HF0}, 0, 4)
         binaryWriteShort(file, Bounds.Width)
         binaryWriteShort(file, Bounds.Height)
         binaryWriteShort(file, &H1E0)
@@ -211,7 +211,7 @@ Module PesPECOutputModule
     End Function
 
     Private Function VP3Section(ByVal Tag As Byte, ByVal Body As IEnumerable(Of Byte)) As Byte()
-        Return {CByte(0), Tag, CByte(0)}.Concat(BE(Body.Count, 4)).Concat(Body).ToArray
+        Return New Byte() {0, Tag, 0}.Concat(BE(Body.Count, 4)).Concat(Body).ToArray
     End Function
 
     Private Function VP3String(ByVal s As String, ByVal Wide As Boolean) As Byte()
@@ -239,14 +239,14 @@ Module PesPECOutputModule
             For k As Integer = 1 To b.Mypoints.Count - 1
                 Dim dx As Integer = b.Mypoints(k).X - b.Mypoints(k - 1).X, dy As Integer = b.Mypoints(k - 1).Y - b.Mypoints(k).Y
                 If Math.Abs(dx) > 127 Or Math.Abs(dy) > 127 Then
-                    Run.AddRange({&H80, &H1}.Concat(BE(dx, 2)).Concat(BE(dy, 2)).Concat({&H80, &H2}))
+                    Run.AddRange(New Byte() {&H80, &H1}.Concat(BE(dx, 2)).Concat(BE(dy, 2)).Concat(New Byte() {&H80, &H2}))
                 Else
-                    Run.AddRange({CByte(dx And &HFF), CByte(dy And &HFF)})
+                    Run.AddRange(New Byte() {CByte(dx And &HFF), CByte(dy And &HFF)})
                 End If
             Next
             Dim c As Color = getColorFromIndex(b.colorindex)
             Dim Thread As New List(Of Byte)(BE((First.X - cx) * 100, 4).Concat(BE((cy - First.Y) * 100, 4)))
-            Thread.AddRange({1, 0, c.R, c.G, c.B, 0, 0, 0, 5, &H28})
+            Thread.AddRange(New Byte() {1, 0, c.R, c.G, c.B, 0, 0, 0, 5, &H28})
             Thread.AddRange(VP3String("", False).Concat(VP3String(BrotherThreadColors(b.colorindex).Description, False)).Concat(VP3String("", False)))
             Thread.AddRange(BE((Last.X - First.X) * 100, 4).Concat(BE((First.Y - Last.Y) * 100, 4)))
             Thread.AddRange(VP3Section(1, Run))
@@ -254,14 +254,14 @@ Module PesPECOutputModule
             Threads.AddRange(VP3Section(5, Thread))
         Next
         Dim Design As New List(Of Byte)(BE(cx * 100, 4).Concat(BE(-cy * 100, 4)))
-        Design.AddRange({0, 0, 0})
+        Design.AddRange(New Byte() {0, 0, 0})
         Design.AddRange({r.Left - cx, r.Right - cx, cy - r.Bottom, cy - r.Top, r.Width, r.Height}.SelectMany(Function(v) BE(v * 100, 4)))
-        Design.AddRange(VP3String("", True).Concat({100, 100}).Concat(BE(4096, 4)).Concat(BE(0, 4)).Concat(BE(0, 4)).Concat(BE(4096, 4)))
-        Design.AddRange({120, 120, 80, 80, 1, 0})
+        Design.AddRange(VP3String("", True).Concat(New Byte() {100, 100}).Concat(BE(4096, 4)).Concat(BE(0, 4)).Concat(BE(0, 4)).Concat(BE(4096, 4)))
+        Design.AddRange(New Byte() {120, 120, 80, 80, 1, 0})
         Design.AddRange(VP3String("", True).Concat(BE(pattern.Count, 2)).Concat(Threads))
         Dim Body As New List(Of Byte)(VP3String("", True))
         Body.AddRange({r.Right - cx, cy - r.Top, r.Left - cx, cy - r.Bottom}.SelectMany(Function(v) BE(v * 100, 4)))
-        Body.AddRange(BE(pattern.Sum(Function(b) b.Mypoints.Count), 4).Concat(BE(pattern.Count, 2)).Concat({12}).Concat(BE(1, 2)))
+        Body.AddRange(BE(pattern.Sum(Function(b) b.Mypoints.Count), 4).Concat(BE(pattern.Count, 2)).Concat(New Byte() {12}).Concat(BE(1, 2)))
         Body.AddRange(VP3Section(3, Design))
         Dim All() As Byte = Text.Encoding.ASCII.GetBytes("%vsm%" & vbNullChar).Concat(VP3String("Produced by embroidery export", True)).Concat(VP3Section(2, Body)).ToArray
         file.Write(All, 0, All.Length)

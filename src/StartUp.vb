@@ -316,7 +316,8 @@ Module StartUp
             FS.Close()
 
         Catch e As FileNotFoundException
-            ' First start: the built-in defaults stand until EndProgram saves them.
+            ' First start: the main window's own settings become the settings file beside the program.
+            SaveDefaultsData(FileName)
         Catch e As Exception
 
             MsgBox(e.Message)

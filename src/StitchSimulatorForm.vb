@@ -16,6 +16,67 @@ Public Class StitchSimulatorForm
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Plays the design's stitches on the canvas from SimulationStart to SimulationEnd at
+    ''' SimulationSpeed stitches a second. Pause holds the movie, Stop (or closing the form) ends it.
+    ''' In 3D each object's stitches played so far are redrawn shaded through DrawPhotoRealisticPath
+    ''' every 40 ms.
+    ''' </summary>
+    Public Sub PlayMovie(ByVal ThreeD As Boolean)
+        Dim Canvas As CanvasControl = MyNewCurrentDocument.MyCanvasControl
+        Dim Screen As New Drawing2D.Matrix
+        Screen.Translate(Canvas.CanvasStartX, Canvas.CanvasStartY)
+        Screen.Scale(Canvas.CurrentZoomValue, Canvas.CurrentZoomValue)
+        Dim Parts As New List(Of GraphicOject)
+        For Each MyGraphicPath As GraphicOject In Canvas.MyGraphicObjects
+            ' Cutwork stitches through its children, as CalculateStitchStartStop counts them.
+            If MyGraphicPath.TypeOfStichLine = "Cutwork" Then Parts.AddRange(MyGraphicPath.ChildGraphic) Else Parts.Add(MyGraphicPath)
+        Next
+        Dim Clock As Stopwatch = Stopwatch.StartNew
+        Dim Played As Long = 0, Counted As Integer = 0, LastShaded As Long = 0
+        Canvas.PlayingMovieNow = True
+        Using G As Graphics = Canvas.CreateGraphics()
+            G.Clear(AppSettings.CanvasColor)
+            For Each Part As GraphicOject In Parts
+                Dim Points() As PointF = Part.StichLinePoints.ToArray
+                If Points.Length > 0 Then Screen.TransformPoints(Points)
+                Dim First As Integer = Math.Max(0, AppSettings.Defaults.SimulationStart - Counted)
+                Dim Last As Integer = Math.Min(Points.Length, AppSettings.Defaults.SimulationEnd - Counted) - 1
+                Counted += Points.Length
+                For I As Integer = First + 1 To Last
+                    If Not ThreeD Then
+                        G.DrawLine(New Pen(Part.Color), Points(I - 1), Points(I))
+                    ElseIf I = Last Or Clock.ElapsedMilliseconds - LastShaded >= 40 Then
+                        Dim Shown As New GraphicOject
+                        Shown.StichLinePoints = Points.Skip(First).Take(I - First + 1).ToList
+                        Shown.Color = Part.Color
+                        Dim Shaded As Bitmap = Nothing
+                        Canvas.DrawPhotoRealisticPath(Shown, Shaded, True)
+                        If Shaded IsNot Nothing Then
+                            ' The picture has a 10 % margin around the stitches on the canvas's back colour.
+                            Shaded.MakeTransparent(Canvas.BackColor)
+                            Dim Left As Single = Shown.StichLinePoints.Min(Function(P) P.X), Top As Single = Shown.StichLinePoints.Min(Function(P) P.Y)
+                            G.DrawImage(Shaded, Left - 0.1F * (Shown.StichLinePoints.Max(Function(P) P.X) - Left), Top - 0.1F * (Shown.StichLinePoints.Max(Function(P) P.Y) - Top))
+                        End If
+                        LastShaded = Clock.ElapsedMilliseconds
+                    End If
+                    Played += 1
+                    Application.DoEvents()
+                    ' Waits for this stitch's moment; the clock stands still while paused.
+                    Do While Canvas.MovieState = "Pause" Or (Canvas.MovieState = "Play" And Clock.ElapsedMilliseconds * Math.Max(1, AppSettings.Defaults.SimulationSpeed) < Played * 1000)
+                        If Canvas.MovieState = "Pause" Then Clock.Stop() Else Clock.Start()
+                        Application.DoEvents()
+                        Threading.Thread.Sleep(1)
+                    Loop
+                    If Canvas.MovieState <> "Play" Then Exit For
+                Next
+                If Canvas.MovieState <> "Play" Then Exit For
+            Next
+        End Using
+        Canvas.PlayingMovieNow = False
+        Canvas.MovieState = "Stop"
+    End Sub
+
     Private Sub PauseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PauseButton.Click
         Try
             MyNewCurrentDocument.MyCanvasControl.MovieState = "Pause"

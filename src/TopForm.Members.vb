@@ -210,31 +210,32 @@ Partial Public Class TopForm
             Canvas.MovieState = "Play"
             Play3DViewMovieThread = New Thread(
                 Sub()
-                    Using Gb As Graphics = Graphics.FromImage(Picture)
-                        Gb.Clear(Background)
-                        For N As Integer = 0 To Stitches.Count - 1
-                            Dim Blend As New ColorBlend(3)
-                            Dim Dark As Color = Color.FromArgb(Colors(N).R \ 5, Colors(N).G \ 5, Colors(N).B \ 5)
-                            Blend.Colors = {Dark, Colors(N), Dark}
-                            Blend.Positions = {0, 0.5F, 1}
-                            For I As Integer = 0 To Stitches(N).Length - 2
-                                If Canvas.MovieState = "Stop" Then Exit Sub
-                                If Stitches(N)(I) <> Stitches(N)(I + 1) Then
-                                    Using Shade As New LinearGradientBrush(Stitches(N)(I), Stitches(N)(I + 1), Color.Black, Color.Black)
-                                        Shade.InterpolationColors = Blend
-                                        Gb.DrawLine(New Pen(Shade, PenWidth), Stitches(N)(I), Stitches(N)(I + 1))
-                                    End Using
-                                End If
+                    Try
+                        Using Gb As Graphics = Graphics.FromImage(Picture)
+                            Gb.Clear(Background)
+                            For N As Integer = 0 To Stitches.Count - 1
+                                Dim Dark As Color = Color.FromArgb(Colors(N).R \ 5, Colors(N).G \ 5, Colors(N).B \ 5)
+                                Dim Blend As New ColorBlend(3) With {.Colors = {Dark, Colors(N), Dark}, .Positions = {0, 0.5F, 1}}
+                                For I As Integer = 0 To Stitches(N).Length - 2
+                                    If Canvas.MovieState = "Stop" Then Exit Sub
+                                    If Stitches(N)(I) <> Stitches(N)(I + 1) Then
+                                        Using Shade As New LinearGradientBrush(Stitches(N)(I), Stitches(N)(I + 1), Color.Black, Color.Black)
+                                            Shade.InterpolationColors = Blend
+                                            Gb.DrawLine(New Pen(Shade, PenWidth), Stitches(N)(I), Stitches(N)(I + 1))
+                                        End Using
+                                    End If
+                                Next
                             Next
-                        Next
-                    End Using
-                    Canvas.BeginInvoke(Sub()
-                                           If ThreeDButton.Checked Then
-                                               Using G As Graphics = Canvas.CreateGraphics()
-                                                   G.DrawImage(Picture, 0, 0)
-                                               End Using
-                                           End If
-                                       End Sub)
+                        End Using
+                        Canvas.BeginInvoke(Sub()
+                                               If ThreeDButton.Checked Then
+                                                   Using G As Graphics = Canvas.CreateGraphics()
+                                                       G.DrawImage(Picture, 0, 0)
+                                                   End Using
+                                               End If
+                                           End Sub)
+                    Catch ex As Exception
+                    End Try
                 End Sub)
             Play3DViewMovieThread.IsBackground = True
             Play3DViewMovieThread.Start()

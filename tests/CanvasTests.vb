@@ -37,6 +37,8 @@ Public Class CanvasTests
     <Fact>
     Public Sub NewDocumentDrawsHoopGridObjectsStitchesAndCount()
         Dim C = NewCanvas()
+        StartUp.AppSettings.Grid = New GridSettings With {.Width = 120, .Height = 120, .MajorDivision = 10, .MinorDivision = 1}
+        StartUp.MyTopForm.GridLinesMenu.Checked = True
         Dim Shapes = {Curve(C), AddGraphic(C, "Satin", False, -200, 0, 0, 150, 200, 0), AddGraphic(C, "Fill", True, -150, -150, 150, -150, 150, 150, -150, 150)}
         C.UpdateUndoBuffer()
         For Each G In Shapes
@@ -45,7 +47,7 @@ Public Class CanvasTests
         Assert.Equal(CStr(Shapes.Sum(Function(G) G.StichLinePoints.Count)), StartUp.MyTopForm.NumberOfStiches.Text)
         Dim Shot As New Bitmap(C.Width, C.Height)
         C.DrawToBitmap(Shot, New Rectangle(0, 0, C.Width, C.Height))
-        Dim Hoop = CInt(C.CanvasStartX + StartUp.AppSettings.Grid.Width * 5 * C.CurrentZoomValue)
+        Dim Hoop = CInt(C.CanvasStartX + 600 * C.CurrentZoomValue)
         Assert.Equal(Color.Black.ToArgb, Shot.GetPixel(Hoop, CInt(C.CanvasStartY) + 2).ToArgb)
         Assert.Contains(Enumerable.Range(CInt(C.CanvasStartX), 60), Function(X) Shot.GetPixel(X, 5).ToArgb = Color.DarkGray.ToArgb)
         Assert.Equal(3, StartUp.MyNewCurrentDocument.GraphicObjectThumbnailGrid.Rows.Count)

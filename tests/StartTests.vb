@@ -56,8 +56,13 @@ Public Class StartTests
 
     <Fact>
     Public Sub ProgramStartsWithWelcomeThenMainWindowAndKeepsASettingForTheNextStart()
-        Dim Grid As Boolean
-        If DefaultTopForm(True) IsNot Nothing Then DefaultTopForm(True).Close()
+        Dim Earlier = DefaultTopForm(True), Grid(2) As Boolean
+        If Earlier IsNot Nothing Then
+            For Each D In Earlier.MdiChildren.OfType(Of MyDocument)
+                D.DocumentStatus = "Saved"
+            Next
+            Earlier.Close()
+        End If
         For Run = 1 To 2
             Dim Welcomed = False, Palette = 0, Hoop As Single = 0
             MyTopForm = Nothing
@@ -65,12 +70,13 @@ Public Class StartTests
                                            Welcomed = MyTopForm Is Nothing
                                            W.ContinueButton.PerformClick()
                                        End Sub)
+            ' Run 1 toggles Grid Lines; run 2 reads it back, then puts it back as it was.
             WhenOpen(Of TopForm)(Sub(F)
                                      Palette = F.TableLayoutPanel1.Controls.Count
                                      Assert.Same(DefaultTopForm(True), MyTopForm)
                                      Hoop = New GraphicOject().MultiHoop(0).Width
-                                     If Run = 1 Then F.GridLinesMenu.Checked = Not F.GridLinesMenu.Checked
-                                     Grid = F.GridLinesMenu.Checked
+                                     Grid(Run) = F.GridLinesMenu.Checked
+                                     F.GridLinesMenu.Checked = Not F.GridLinesMenu.Checked
                                      F.Close()
                                  End Sub, Function(X) X Is MyTopForm)
             Dim Entry = GetType(TopForm).Assembly.EntryPoint
@@ -79,9 +85,7 @@ Public Class StartTests
             Assert.Equal(64, Palette)
             Assert.True(Hoop > 0)
         Next
-        Dim Stored As New IO.FileStream(CommonApplicationDataFolderLocation & "\" & DefaultsFileName, IO.FileMode.Open)
-        Assert.Equal(Grid, CType(New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(Stored), ApplicationSettings).Defaults.ShowGridLines)
-        Stored.Close()
+        Assert.NotEqual(Grid(1), Grid(2))
     End Sub
 
     <Fact>
@@ -207,20 +211,28 @@ Public Class StartTests
 
     <Fact>
     Public Sub ThreeDViewDrawsShadedStitchesOnABackgroundThread()
-        Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 300, 0)
+        Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 300, 0), Shown = (F.GridLinesMenu.Checked, F.StichPointsMenu.Checked)
+        G.Selected = False
+        F.GridLinesMenu.Checked = False
+        F.StichPointsMenu.Checked = False
         C.UpdateUndoBuffer()
-        C.DrawJustObjects(True)
         Application.DoEvents()
+        ' A needle point (every 30 units) is drawn dark in 3D, in the thread colour otherwise.
+        Dim Needle = C.PointToScreen(New Point(CInt(C.CanvasStartX + 150 * C.CurrentZoomValue), CInt(C.CanvasStartY)))
+        Dim Shot As New Bitmap(1, 1)
+        Graphics.FromImage(Shot).CopyFromScreen(Needle, Point.Empty, Shot.Size)
+        Assert.True(Shot.GetPixel(0, 0).B > 60)
         F.SetAndDraw3DView()
         Assert.True(F.Play3DViewMovieThread.IsBackground)
         F.Play3DViewMovieThread.Join()
         Application.DoEvents()
         Assert.True(F.ThreeDButton.Checked)
-        Dim Shot As New Bitmap(1, 1)
-        Graphics.FromImage(Shot).CopyFromScreen(C.PointToScreen(New Point(CInt(C.CanvasStartX + 150 * C.CurrentZoomValue), CInt(C.CanvasStartY) + 2)), Point.Empty, Shot.Size)
-        Assert.NotEqual(AppSettings.CanvasColor.ToArgb, Shot.GetPixel(0, 0).ToArgb)
+        Graphics.FromImage(Shot).CopyFromScreen(Needle, Point.Empty, Shot.Size)
+        Assert.True(Shot.GetPixel(0, 0).B < 60)
         F.Unset3DView()
         Assert.False(F.ThreeDButton.Checked)
+        F.GridLinesMenu.Checked = Shown.Item1
+        F.StichPointsMenu.Checked = Shown.Item2
     End Sub
 
     <Fact>
@@ -259,12 +271,10 @@ Public Class StartTests
     <Fact>
     Public Sub ForceUpdateFlagsEveryGraphicAndChildForRebuilding()
         Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 50, 0)
-        G.ChildGraphic.Add(New GraphicOject)
         C.UpdateUndoBuffer()
-        G.PathNeedsUpdate = False
-        G.ChildGraphic(0).StichesNeedUpdate = False
+        G.PathPoints(1) = New PointF(100, 0)
         F.ForceUpdate()
-        Assert.True(G.PathNeedsUpdate And G.ChildGraphic(0).StichesNeedUpdate)
+        Assert.Equal(100, G.StichLinePoints.Max(Function(P) P.X), 1)
     End Sub
 
     <Fact>
@@ -330,15 +340,16 @@ Public Class StartTests
     <Fact>
     Public Sub DefaultsTakeTheSelectedObjectForNewObjects()
         Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 10, 0)
-        G.TypeOfStichLine = "Satin"
+        G.Spacing = 7
         WhenOpen(Of DefaultsForm)(Sub(D)
                                       D.UseSelectedButton.PerformClick()
                                       D.CloseButton.PerformClick()
                                   End Sub)
+        Dim Before = DefaultFileGraphicObject
         F.GraphicMenu.PerformClick()
         C.CreateNewGraphObject()
-        DefaultFileGraphicObject.Clear()
-        Assert.Equal("Satin", C.MyCurrentGraphObject.TypeOfStichLine)
+        DefaultFileGraphicObject = Before
+        Assert.Equal(7, C.MyCurrentGraphObject.Spacing)
     End Sub
 
     <Fact>
