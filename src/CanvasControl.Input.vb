@@ -268,7 +268,7 @@ Partial Public Class CanvasControl
             Case "SpacePointsEquallyVertically", "SpacePointsEquallyHorizontally", "SpacePointsEquallyBoth", "SpaceCurveEquallyVertical", "SpaceCurveEquallyHorizontal", "SpaceCurveEquallyBoth"
                 GatherListOfMultiPoints()
             Case "MoveSelectedPoints", "ModifyPoints", "MoveGraphic", "Pan"
-                If Not MoveActivated And CurrentMode = "MoveSelectedPoints" Then GatherListOfMultiPoints()
+                If Not Dragged And CurrentMode = "MoveSelectedPoints" Then GatherListOfMultiPoints()
                 If MoveActivated And Dragged And CurrentMode <> "Pan" Then UpdateUndoBuffer()
                 MoveActivated = False
             Case "FreeRotate"

@@ -8,8 +8,8 @@ Partial Public Class CanvasControl
     ''' First pick of the two-click tools (circle centre, maze start); the freehand stroke's last
     ''' centre point and the time its last point was laid.
     ''' </summary>
-    Public ToolFirstPoint, FreehandCentre As PointF
-    Public FreehandLastTick As Integer
+    Private ToolFirstPoint, FreehandCentre As PointF
+    Private FreehandLastTick As Integer
 
     Private Sub ToolsMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown
         If e.Button <> MouseButtons.Left Then Exit Sub
@@ -71,7 +71,7 @@ Partial Public Class CanvasControl
     End Function
 
     ''' <summary>
-    ''' Appends a point, keeping PathPoints, PointTypes and NodeSnaps index-parallel.
+    ''' Adds a point at Index (the end by default), keeping PathPoints, PointTypes and NodeSnaps index-parallel.
     ''' </summary>
     Public Sub AddPathPoint(ByVal g As GraphicOject, ByVal p As PointF, ByVal PointType As String, Optional ByVal Index As Integer = -1)
         If Index < 0 Then Index = g.PathPoints.Count
@@ -111,8 +111,9 @@ Partial Public Class CanvasControl
     ''' third and two thirds, so the same formulas serve both.
     ''' </summary>
     Private Function SegmentPoints(ByVal g As GraphicOject, ByVal i As Integer) As PointF()
-        If g.PointTypes(i + 1) = "ControlPoint" Then Return {g.PathPoints(i), g.PathPoints(i + 1), g.PathPoints(i + 2), g.PathPoints(i + 3)}
-        Return {g.PathPoints(i), ReturnPoint(g.PathPoints(i), g.PathPoints(i + 1), 1 / 3), ReturnPoint(g.PathPoints(i), g.PathPoints(i + 1), 2 / 3), g.PathPoints(i + 1)}
+        Dim P = Function(k As Integer) g.PathPoints(k Mod g.PathPoints.Count)
+        If g.PointTypes((i + 1) Mod g.PathPoints.Count) = "ControlPoint" Then Return {P(i), P(i + 1), P(i + 2), P(i + 3)}
+        Return {P(i), ReturnPoint(P(i), P(i + 1), 1 / 3), ReturnPoint(P(i), P(i + 1), 2 / 3), P(i + 1)}
     End Function
 
     Private Function BezierPoint(ByVal s() As PointF, ByVal t As Single) As PointF
@@ -121,13 +122,14 @@ Partial Public Class CanvasControl
     End Function
 
     ''' <summary>
-    ''' The start index of every segment of g.
+    ''' The start index of every segment of g, with the one back to the first point of a closed
+    ''' curve whose last point is elsewhere (as CreatePaths draws it).
     ''' </summary>
     Private Function SegmentStarts(ByVal g As GraphicOject) As List(Of Integer)
-        Dim Starts As New List(Of Integer), i As Integer = 0
-        While i < g.PathPoints.Count - 1
+        Dim Starts As New List(Of Integer), i As Integer = 0, n As Integer = g.PathPoints.Count
+        While i < n - If(g.Closed AndAlso n > 1 AndAlso g.PathPoints.Last <> g.PathPoints(0), 0, 1)
             Starts.Add(i)
-            i += If(g.PointTypes(i + 1) = "ControlPoint", 3, 1)
+            i += If(g.PointTypes((i + 1) Mod n) = "ControlPoint", 3, 1)
         End While
         Return Starts
     End Function
@@ -165,7 +167,7 @@ Partial Public Class CanvasControl
             Dim s() As PointF = SegmentPoints(h, i)
             Dim a = ReturnPoint(s(0), s(1), t), b = ReturnPoint(s(1), s(2), t), c = ReturnPoint(s(2), s(3), t)
             Dim d = ReturnPoint(a, b, t), f = ReturnPoint(b, c, t)
-            If h.PointTypes(i + 1) = "ControlPoint" Then
+            If h.PointTypes((i + 1) Mod h.PathPoints.Count) = "ControlPoint" Then
                 h.PathPoints(i + 1) = a : h.PathPoints(i + 2) = c
                 AddPathPoint(h, f, "ControlPoint", i + 2)
                 AddPathPoint(h, ReturnPoint(d, f, t), "EndPoint", i + 2)
@@ -227,7 +229,14 @@ Partial Public Class CanvasControl
         MyCurrentGraphObject = CopyClass(Graphic)
         For Each g In {MyCurrentGraphObject}.Concat(MyCurrentGraphObject.ChildGraphic)
             g.InitializeNonSerialiableComponents()
+            Dim Old As New List(Of PointF)(g.PathPoints), Q As List(Of PointF) = g.PathPoints
             OffsetPoints(g, Offset, g.Closed)
+            ' A Bézier keeps the directions of its control points, their distances scaled as its chord.
+            For Each i In SegmentStarts(g).Where(Function(k) g.PointTypes(k + 1) = "ControlPoint")
+                Dim s As Single = Distance(Q(i), Q(i + 3)) / Distance(Old(i), Old(i + 3))
+                Q(i + 1) = New PointF(Q(i).X + (Old(i + 1).X - Old(i).X) * s, Q(i).Y + (Old(i + 1).Y - Old(i).Y) * s)
+                Q(i + 2) = New PointF(Q(i + 3).X + (Old(i + 2).X - Old(i + 3).X) * s, Q(i + 3).Y + (Old(i + 2).Y - Old(i + 3).Y) * s)
+            Next
         Next
         MyCurrentGraphObject.Selected = False
         AddCurrentGraphic()

@@ -60,9 +60,9 @@ Module DSTModule
                 Dim edrstring As String = ""
                 Dim namestr As String() = Split(My.Computer.FileSystem.GetName(filename), ".")
                 ' Hoop 0 keeps the given name and hoop n gets " Hn", e.g. "rose.dst" on hoop 2
-                ' becomes "rose H2.dst". Split is case-sensitive, so a name without ".dst" gets
-                ' the extension appended to the whole name.
-                Dim out1 As String() = Split(filename, ".dst")
+                ' becomes "rose H2.dst". Split ignores case, so "rose.DST" gives "rose.dst"; a name
+                ' without ".dst" gets the extension appended to the whole name.
+                Dim out1 As String() = Split(filename, ".dst", , CompareMethod.Text)
                 If MyHoopNumber = 0 Then
                     out1(0) &= ".dst"
                 Else
@@ -79,7 +79,7 @@ Module DSTModule
                 Dim newout As System.IO.FileStream = System.IO.File.OpenWrite(out1(0))
                 Dim MyNewStream As IO.FileStream
 
-                Dim out2 As String() = Split(filename, ".dst")
+                Dim out2 As String() = Split(filename, ".dst", , CompareMethod.Text)
                 If MyHoopNumber = 0 Then
                     out2(0) &= ".edr"
                 Else

@@ -57,7 +57,7 @@ Module FillSectionModule
                 Dim b As Sections = Nexts(0)
                 If ListOfSections.Where(Function(s) Touches(s.Columns.Last, b.Columns.First)).Count <> 1 Then Continue For
                 a.Columns.AddRange(b.Columns)
-                ListOfSections.Remove(b)
+                ListOfSections.RemoveAt(ListOfSections.FindIndex(Function(s) s Is b))
                 Joined = True
                 Exit For
             Next

@@ -76,7 +76,8 @@ Module PesPECOutputModule
     ''' name for hoop 0, " H&lt;n&gt;" before the extension for hoop n.
     ''' </summary>
     Public Sub ExportEachHoop(ByVal MyGraphicObjects As List(Of GraphicOject), ByVal filename As String, ByVal Extension As String, ByVal Writer As Action(Of List(Of StitchBlocks), IO.Stream, String))
-        For i As Integer = 0 To MyGraphicObjects(0).MultiHoop.Count - 1
+        For Hoop As Integer = 0 To MyGraphicObjects(0).MultiHoop.Count - 1
+            Dim i As Integer = Hoop
             If Not MyGraphicObjects.Any(Function(g) g.MultiHoop(i).IsStitched) Then Continue For
             Dim s As String = Split(filename, Extension)(0) & If(i = 0, "", " H" & i) & Extension
             Using file As IO.FileStream = IO.File.Create(s)

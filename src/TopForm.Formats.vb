@@ -9,7 +9,7 @@ Partial Public Class TopForm
         If LicenseMode = 5 Then
             MsgBox("Your email address or key is not entered correctly. Restart QuadaFen and enter the correct information to enable " & Format & " output.")
         ElseIf LicenseMode = 0 Then
-            MsgBox("Your trial Of EmbroiderWare is not licensed yet.  Enter the license key to enable " & Format & " output.")
+            MsgBox("Your trial of QuadaFen is not licensed yet.  Enter the license key to enable " & Format & " output.")
         ElseIf LicenseMode = 2 Then
             MsgBox("Your trial of QuadaFen is expired.  You must install the purchased version of QuadaFen to enable " & Format & " output.")
         ElseIf LicenseMode = 3 Then

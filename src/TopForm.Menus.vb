@@ -83,7 +83,7 @@ Partial Public Class TopForm
 
 #Region "Edit"
     '   Copies the selection and pastes it in place; the pasted copies stay selected. A stitch type is given to them when one is named.
-    Public Sub DuplicateSelection(Optional ByVal NewStitchType As String = "")
+    Private Sub DuplicateSelection(Optional ByVal NewStitchType As String = "")
         Try
             CopyGraphics()
             Paste(0, 0)
@@ -292,7 +292,7 @@ Partial Public Class TopForm
 
 #Region "Stitch types"
     '   Gives every selected object the stitch type, as RunningStitchMenu_Click does.
-    Public Sub SetSelectedStitchType(ByVal NewType As String)
+    Private Sub SetSelectedStitchType(ByVal NewType As String)
         For Each Graphic As GraphicOject In MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects
             If Graphic.Selected Then
                 MyNewCurrentDocument.UpdateStitchType(Graphic, NewType)

@@ -41,6 +41,8 @@ Partial Public Class TopForm
     End Sub
 
     Private Sub OffsetCurveMenu_Click(sender As Object, e As EventArgs) Handles OffsetCurveMenu.Click
+        Dim Distance As String = InputBox("Offset distance (mm)", "Offset Curve", AppSettings.Defaults.CurveOffset / 10)
+        If Distance <> "" Then AppSettings.Defaults.CurveOffset = Val(Distance) * 10
         EnterMode("OffsetCurve", "Click the curve to offset.", OffsetCurveMenu)
     End Sub
 

@@ -95,7 +95,7 @@ Public Class ExportTests
         Dim F = Path.Combine(Dir, "s.pes")
         PesPECOutputModule.ExportPESFile(Design, F)
         Assert.Equal(22, BitConverter.ToInt32(File.ReadAllBytes(F), 8))
-        If StartUp.MyTopForm Is Nothing Then StartUp.MyTopForm = New TopForm
+        If StartUp.MyTopForm Is Nothing OrElse StartUp.MyTopForm.IsDisposed Then StartUp.MyTopForm = New TopForm
         Dim Doc As New MyDocument
         Doc.Show()
         StartUp.MyNewCurrentDocument = Doc
@@ -104,7 +104,6 @@ Public Class ExportTests
         Assert.Equal({5, 2}, G.Select(Function(k) k.ColorNumber))
         Assert.Equal({New PointF(0, 0), New PointF(10, 0), New PointF(10, 10)}, G(0).StichLinePoints)
         Assert.Equal(Misc.getColorFromIndex(2), G(1).Color)
-        Doc.Close()
     End Sub
 
     <Fact>
@@ -168,5 +167,25 @@ Public Class ExportTests
         P.Clear()
         Call New MazeSolverModule.MazeSolver(M) With {.AllowDiagonals = True}.GetSolvedPath(0, 0, 2, 0, P)
         Assert.Empty(P)
+    End Sub
+    Private Shared Function Section(ParamArray C() As Integer) As Sections
+        Dim S As New Sections
+        For i = 0 To C.Length - 1 Step 3
+            S.Columns.Add(New PointColumn With {.BaseColumnIndexX = C(i), .BaseColumnStartPointY = C(i + 1), .BaseColumnEndPointY = C(i + 2)})
+        Next
+        Return S
+    End Function
+
+    <Fact>
+    Public Sub FillSectionsSplitWhereColumnsPartOrderAndRejoinContinuations()
+        ' (column, first row, last row) triples; column 2 of the first section does not touch column 1
+        Dim L As New List(Of Sections) From {Section(0, 0, 5, 1, 0, 5, 2, 20, 25), Section(1, 10, 15), Section(2, 0, 5, 3, 0, 5)}
+        SplitDisjoinedSections(L)
+        For i = 0 To L.Count - 2
+            OrderSectionList(i, L)
+        Next
+        Assert.Equal({0, 1, 2, 2}, L.Select(Function(S) S.Columns(0).BaseColumnIndexX))
+        GroupSectionList(L, New GraphicOject)
+        Assert.Equal({"0 1 2 3", "1", "2"}, L.Select(Function(S) String.Join(" ", S.Columns.Select(Function(C) C.BaseColumnIndexX))))
     End Sub
 End Class

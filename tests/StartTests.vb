@@ -56,13 +56,12 @@ Public Class StartTests
 
     <Fact>
     Public Sub ProgramStartsWithWelcomeThenMainWindowAndKeepsASettingForTheNextStart()
+        ' Under Mono the end of the program's message loop closes every open form: no save prompts.
         Dim Earlier = DefaultTopForm(True), Grid(2) As Boolean
-        If Earlier IsNot Nothing Then
-            For Each D In Earlier.MdiChildren.OfType(Of MyDocument)
-                D.DocumentStatus = "Saved"
-            Next
-            Earlier.Close()
-        End If
+        For Each D In Application.OpenForms.OfType(Of MyDocument).Concat(If(Earlier?.MdiChildren, {}).OfType(Of MyDocument)).ToList
+            D.DocumentStatus = "Saved"
+        Next
+        If Earlier IsNot Nothing Then Earlier.Close()
         For Run = 1 To 2
             Dim Welcomed = False, Palette = 0, Hoop As Single = 0
             MyTopForm = Nothing

@@ -85,11 +85,13 @@ Public Class ToolsTests
     Public Sub PercentagePointGoesOnTheClickedSegmentAtThatPercentage()
         Dim C = NewCanvas()
         Dim G = Line(C, 0, 0, 100, 0, 100, 100, 0, 100)
+        G.Closed = True
         MyTopForm.SplitCurvePercentageText.Text = "25"
         MyTopForm.PickAPercentagePointOnCurveMenuItem.PerformClick()
         Mouse(C, "Down", MouseButtons.Left, 98, 70)
-        Assert.Equal("0,0 100,0 100,25 100,100 0,100", Pts(G.PathPoints))
-        Assert.Equal(5, G.NodeSnaps.Count)
+        Mouse(C, "Down", MouseButtons.Left, 2, 30)
+        Assert.Equal("0,0 100,0 100,25 100,100 0,100 0,75", Pts(G.PathPoints))
+        Assert.Equal(6, G.NodeSnaps.Count)
     End Sub
 
     <Fact>
@@ -124,12 +126,24 @@ Public Class ToolsTests
     <Fact>
     Public Sub OffsetCurveAddsACopyAtTheSetDistance()
         Dim C = NewCanvas()
-        Line(C, 0, 0, 100, 0)
-        AppSettings.Defaults.CurveOffset = 30
+        C.AddCircle(New PointF(0, 0), New PointF(100, 0))
+        Dim Answer As New Timer With {.Interval = 50}
+        AddHandler Answer.Tick, Sub()
+                                    Dim F = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(X) X.Text = "Offset Curve")
+                                    If F Is Nothing Then Return
+                                    Answer.Stop()
+                                    F.Controls.OfType(Of TextBox).Single.Text = "3"
+                                    F.AcceptButton.PerformClick()
+                                End Sub
+        Answer.Start()
         MyTopForm.OffsetCurveMenu.PerformClick()
-        Mouse(C, "Down", MouseButtons.Left, 50, 2)
+        Mouse(C, "Down", MouseButtons.Left, 0, 101)
         Dim Copy = C.MyGraphicObjects(1)
-        Assert.Equal("0,30 100,30", Pts(Copy.PathPoints))
+        C.CreatePaths(Copy)
+        Copy.MainPath.Flatten()
+        Dim Radii = Copy.MainPath.PathPoints.Select(Function(P) Dist(P, New PointF(0, 0)))
+        Assert.InRange(Radii.Max - Radii.Min, 0, 0.5)
+        Assert.InRange(Math.Abs(Radii.Average - 100), 29.8, 30.2)
     End Sub
 
     <Fact>
