@@ -240,4 +240,41 @@ Public Class InputTests
         Key(Keys.Enter)
         Assert.Equal("0,0 50,0 100,0", Pts(G.PathPoints))
     End Sub
+    <Fact>
+    Public Sub RemoveUnderlayPutsTheUnderlayBackAsItsOwnGraphic()
+        Dim C = NewCanvas()
+        Dim G = Line(C, False, 0, 0, 100, 0)
+        Dim U = Line(C, False, 0, 5, 100, 5)
+        C.MyGraphicObjects.Remove(U)
+        U.IsUnderlay = True
+        G.ChildGraphic.Add(U)
+        C.UpdateUndoBuffer()
+        MyTopForm.RemoveUnderlayMenu.PerformClick()
+        Click(C, 50, 0)
+        Assert.Empty(G.ChildGraphic)
+        Assert.Equal("0,5 100,5", Pts(C.MyGraphicObjects(1).PathPoints))
+        Assert.False(C.MyGraphicObjects(1).IsUnderlay)
+    End Sub
+    <Fact>
+    Public Sub HeldCtrlSnapsTheClickToANearbyEndPoint()
+        Dim C = NewCanvas()
+        Line(C, False, 0, 0, 50, 0)
+        Key(Keys.L)
+        Key(Keys.ControlKey Or Keys.Control)
+        Click(C, 52, 1)
+        Raise(MyTopForm, "OnKeyUp", New KeyEventArgs(Keys.ControlKey))
+        Click(C, 80, 1)
+        Assert.Equal("50,0 80,1", Pts(C.MyCurrentGraphObject.PathPoints))
+    End Sub
+    <Fact>
+    Public Sub ImageIsPlacedAtTheClickAtItsPixelSizeAndTheModeEnds()
+        Dim C = NewCanvas()
+        C.CreateNewGraphObject()
+        C.MyCurrentGraphObject.Image = New Bitmap(40, 20)
+        C.MyCurrentGraphObject.ShowImage = True
+        C.CurrentMode = "Image"
+        Click(C, 10, 10)
+        Assert.Equal("10,10 30,10", Pts(C.MyGraphicObjects.Single.PathPoints))
+        Assert.Equal("Selecting", C.CurrentMode)
+    End Sub
 End Class
