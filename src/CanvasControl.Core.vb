@@ -299,6 +299,7 @@ Partial Public Class CanvasControl
         UndoPosition = UndoList.Count - 1
         Dim Doc = TryCast(FindForm(), MyDocument)
         If Doc IsNot Nothing Then Doc.DocumentStatus = "Changed"
+        UpdatePropertyGrid()
         FillThumbnailGrid()
     End Sub
 
@@ -370,9 +371,7 @@ Partial Public Class CanvasControl
     End Sub
 
     Public Sub AddPointsToCurrentGraphic(ByVal P As PointF)
-        MyCurrentGraphObject.PathPoints.Add(P)
-        MyCurrentGraphObject.PointTypes.Add("EndPoint")
-        MyCurrentGraphObject.NodeSnaps.Add(New NodeSnapsClass)
+        AddPathPoint(MyCurrentGraphObject, P, "EndPoint")
     End Sub
 
     ''' <summary>

@@ -85,11 +85,8 @@ Partial Public Class CanvasControl
     ''' </summary>
     Private Sub AddCurrentGraphic()
         MyGraphicObjects.Add(MyCurrentGraphObject)
-        MyCurrentGraphObject.ID = MyGraphicObjects.Count
-        MyCurrentGraphObject.PathNeedsUpdate = True : MyCurrentGraphObject.StichesNeedUpdate = True
         MyCurrentGraphObject = Nothing
         UpdateUndoBuffer()
-        DrawJustObjects(True)
     End Sub
 
     ''' <summary>
@@ -178,7 +175,6 @@ Partial Public Class CanvasControl
             h.PathNeedsUpdate = True : h.StichesNeedUpdate = True
         Next
         UpdateUndoBuffer()
-        DrawJustObjects(True)
     End Sub
 
     ''' <summary>
@@ -214,7 +210,6 @@ Partial Public Class CanvasControl
                 End If
                 g.PathNeedsUpdate = True : g.StichesNeedUpdate = True
                 UpdateUndoBuffer()
-                DrawJustObjects(True)
                 Exit Sub
             Next
         Next

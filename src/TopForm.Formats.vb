@@ -75,7 +75,6 @@ Partial Public Class TopForm
             g.StichesNeedUpdate = True
         Next
         MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-        MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
     End Sub
 
 End Class

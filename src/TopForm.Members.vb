@@ -21,7 +21,8 @@ Partial Public Class TopForm
                 MirrorCurveInYMenu, MirrorCurveAboutTwoPointsMenu, SwapInsideOutsideSatinLineMenu, SwapInsideAndOutsideSatinMenu,
                 AddGraphicMenu, RemoveGraphicMenu, CircleMenu, FreeHandByLengthMenu, FreeHandByTimeMenu, ZigZagByStitchesPerMinuteFixedWidthMenu,
                 ZigZagByStitchesPerMinuteVariableWidthMenu, MakeTangentMenu, RemoveTangentMenu, OffsetCurveMenu, PickAPointOnCurveMenu,
-                PickAPointOnCurveTabletMenu, PickAPercentagePointOnCurveMenuItem, MazeToolStripMenuItem}
+                PickAPointOnCurveTabletMenu, PickAPercentagePointOnCurveMenuItem, MazeToolStripMenuItem,
+                AddEmbossToolStripMenuItem, RemoveEmbossToolStripMenuItem, SelectThenEditMenu, SelectThenMoveMenu, SelectThenScaleMenu, SelectThenRotateMenu}
             Item.Checked = False
         Next
         IsOverHighlightedActive = False
@@ -321,7 +322,6 @@ Partial Public Class TopForm
             NewObject.StichesNeedUpdate = True
             Canvas.MyGraphicObjects.Add(NewObject)
             Canvas.UpdateUndoBuffer()
-            Canvas.DrawJustObjects(True)
         Catch ex As Exception
         End Try
     End Sub
@@ -352,7 +352,6 @@ Partial Public Class TopForm
                 Canvas.MyGraphicObjects(I).ID = I + 1
             Next
             Canvas.UpdateUndoBuffer()
-            Canvas.DrawJustObjects(True)
         Catch ex As Exception
         End Try
     End Sub
@@ -404,7 +403,6 @@ Partial Public Class TopForm
                 Next
             Next
             MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-            MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
         Catch ex As Exception
         End Try
     End Sub
@@ -440,7 +438,6 @@ Partial Public Class TopForm
             NewLetter.StichesNeedUpdate = True
             Canvas.MyGraphicObjects.Add(NewLetter)
             Canvas.UpdateUndoBuffer()
-            Canvas.DrawJustObjects(True)
         Catch ex As Exception
         End Try
     End Sub

@@ -82,8 +82,6 @@ Partial Public Class TopForm
             MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.ID = MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Count
         Next
         ForceUpdate()
-        MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-        MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
     End Sub
 
     Private Sub SaveEditsToSelectedLetterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveEditsToSelectedLetterToolStripMenuItem.Click
@@ -98,7 +96,6 @@ Partial Public Class TopForm
         MyNewCurrentDocument = LetterDocumentBeingModified
         LetterDocumentBeingModified = Nothing
         MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-        MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
     End Sub
 
     ''' <summary>
@@ -120,7 +117,6 @@ Partial Public Class TopForm
             Letter.ChildGraphic = Letter.ChildGraphic.Where(Function(c, i) Not Letter.ChildGraphic.Take(i).Any(Function(o) o.TypeOfStichLine = c.TypeOfStichLine And o.PathPoints.SequenceEqual(c.PathPoints))).ToList
         Next
         MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-        MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
     End Sub
 
     Private Sub AddLockToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AddLockToolStripMenuItem.Click
@@ -129,7 +125,6 @@ Partial Public Class TopForm
             Letter.ChildGraphic.Last.StichesNeedUpdate = True
         Next
         MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-        MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
     End Sub
 
     Private Sub SetLettersToAutoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SetLettersToAutoToolStripMenuItem.Click
@@ -139,7 +134,6 @@ Partial Public Class TopForm
             Lettering.PathNeedsUpdate = True : Lettering.StichesNeedUpdate = True
         Next
         MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-        MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
     End Sub
 
     Private Sub MakeItALetterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MakeItALetterToolStripMenuItem.Click
@@ -161,7 +155,6 @@ Partial Public Class TopForm
             Next
         Next
         MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-        MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
     End Sub
 
     Private Sub InspectLettersToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InspectLettersToolStripMenuItem.Click

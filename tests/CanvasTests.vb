@@ -1,13 +1,4 @@
 Public Class CanvasTests
-    Private Shared Function NewCanvas() As CanvasControl
-        If StartUp.MyTopForm Is Nothing Then StartUp.MyTopForm = New TopForm
-        If Misc.BrotherThreadColors.Count = 0 Then Misc.BuildColorTable()
-        Dim Doc As New MyDocument
-        Doc.Show()
-        StartUp.MyNewCurrentDocument = Doc
-        Return Doc.MyCanvasControl
-    End Function
-
     ' Adds a graphic built as the Line and Curve tools build it.
     Private Shared Function AddGraphic(C As CanvasControl, Kind As String, Closed As Boolean, ParamArray Points() As Single) As GraphicOject
         C.CreateNewGraphObject()

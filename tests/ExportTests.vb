@@ -95,12 +95,8 @@ Public Class ExportTests
         Dim F = Path.Combine(Dir, "s.pes")
         PesPECOutputModule.ExportPESFile(Design, F)
         Assert.Equal(22, BitConverter.ToInt32(File.ReadAllBytes(F), 8))
-        If StartUp.MyTopForm Is Nothing OrElse StartUp.MyTopForm.IsDisposed Then StartUp.MyTopForm = New TopForm
-        Dim Doc As New MyDocument
-        Doc.Show()
-        StartUp.MyNewCurrentDocument = Doc
+        Dim G = NewCanvas().MyGraphicObjects
         StartUp.MyTopForm.AddImportedObjects(ImportModule.ReadPESFile(F))
-        Dim G = Doc.MyCanvasControl.MyGraphicObjects
         Assert.Equal({5, 2}, G.Select(Function(k) k.ColorNumber))
         Assert.Equal({New PointF(0, 0), New PointF(10, 0), New PointF(10, 10)}, G(0).StichLinePoints)
         Assert.Equal(Misc.getColorFromIndex(2), G(1).Color)

@@ -4,9 +4,7 @@ Imports System.Reflection
 Public Class GridTests
     ' A document whose grid is filled, as the program fills it, for the first of the graphics (selected).
     Private Function NewDocument(ParamArray Types As String()) As MyDocument
-        BuildColorTable()
-        If MyTopForm Is Nothing Then MyTopForm = New TopForm
-        MyNewCurrentDocument = New MyDocument
+        NewCanvas()
         For Each T In Types
             MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Add(New GraphicOject With {.TypeOfStichLine = T})
         Next

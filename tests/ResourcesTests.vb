@@ -3,7 +3,7 @@ Imports System.Reflection
 Public Class ResourcesTests
     <Fact>
     Public Sub FormsAndStringsLoadTheirResources()
-        If StartUp.MyTopForm Is Nothing Then StartUp.MyTopForm = New TopForm
+        Started()
         For Each t In {GetType(MyDocument), GetType(CircularPatternForm), GetType(ColorsForm),
                        GetType(EditPatternPointsDialog), GetType(LetteringSpacingForm), GetType(MoveByDimensionForm),
                        GetType(PatternForm), GetType(QuickLetteringForm), GetType(SectionSorting), GetType(StitchPatternSelectionForm),

@@ -1,59 +1,4 @@
-Imports System.Threading
-
 Public Class StartTests
-    ' Runs Act once a form of type T is open (e.g. inside a modal loop), as a user would.
-    Private Shared Sub WhenOpen(Of T As Form)(Act As Action(Of T), Optional Match As Func(Of T, Boolean) = Nothing)
-        Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler Tick.Tick, Sub()
-                                  Dim F = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(X) X.Visible AndAlso (Match Is Nothing OrElse Match(X)))
-                                  If F Is Nothing Then Return
-                                  Tick.Stop()
-                                  Act(F)
-                              End Sub
-        Tick.Start()
-    End Sub
-
-    ' The program's default instance of TopForm (My.Forms.TopForm); Existing gives Nothing instead of making one.
-    Private Shared Function DefaultTopForm(Optional Existing As Boolean = False) As TopForm
-        Dim Forms = GetType(TopForm).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        If Existing Then Return Forms.GetType.GetField("m_TopForm").GetValue(Forms)
-        Return Forms.GetType.GetProperty("TopForm").GetValue(Forms)
-    End Function
-
-    ' The folders the build ships beside the program (xunit runs a shadow copy of it).
-    Shared Sub New()
-        For Each Folder In {"FillPatterns", "Lettering", "StitchPatterns"}
-            IO.Directory.CreateDirectory(IO.Path.Combine(ApplicationDirectoryPath, Folder))
-        Next
-    End Sub
-
-    ' The main window as the program creates it; its Load runs the start.
-    Private Shared Function Started() As TopForm
-        Dim F = DefaultTopForm()
-        If Not F.Visible Then
-            WhenOpen(Of WelcomeScreen)(Sub(W) W.ContinueButton.PerformClick())
-            F.Show()
-        End If
-        Return F
-    End Function
-
-    Private Shared Function NewCanvas() As CanvasControl
-        Started().CreateNewDocument()
-        Return MyNewCurrentDocument.MyCanvasControl
-    End Function
-
-    Private Shared Function AddLine(C As CanvasControl, ParamArray Xy() As Single) As GraphicOject
-        C.CreateNewGraphObject()
-        For i = 0 To Xy.Length - 1 Step 2
-            C.AddPointsToCurrentGraphic(New PointF(Xy(i), Xy(i + 1)))
-        Next
-        Dim G = C.MyCurrentGraphObject
-        C.MyGraphicObjects.Add(G)
-        C.MyCurrentGraphObject = Nothing
-        G.Selected = True
-        Return G
-    End Function
-
     <Fact>
     Public Sub ProgramStartsWithWelcomeThenMainWindowAndKeepsASettingForTheNextStart()
         ' Under Mono the end of the program's message loop closes every open form: no save prompts.
@@ -120,7 +65,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub ModeEntriesUncheckTheLastToolAndSetTheirModeKeepingTheSelection()
-        Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 100, 0)
+        Dim F = Started(), C = NewCanvas(), G = Line(C, True, 0, 0, 100, 0)
         Dim Entries As (Action, String, ToolStripItem())() = {(AddressOf F.SelectingItems, "Selecting", {F.SelectMenu}), (AddressOf F.UnSelectingItems, "UnSelecting", {F.UnselectMenu}),
                        (AddressOf F.ModifyPoints, "ModifyPoints", {F.ModifyPointsMenu, F.EditPointsQuickMenu}), (AddressOf F.MoveGraphic, "MoveGraphic", {F.MoveGraphicMenu}),
                        (AddressOf F.ScaleUsingTwoPoints, "ScaleUsingTwoPoints", {F.ScaleUsingTwoPointsMenu, F.ScaleUsingTwoPointsTabletButton}),
@@ -210,7 +155,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub ThreeDViewDrawsShadedStitchesOnABackgroundThread()
-        Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 300, 0), Shown = (F.GridLinesMenu.Checked, F.StichPointsMenu.Checked)
+        Dim F = Started(), C = NewCanvas(), G = Line(C, True, 0, 0, 300, 0), Shown = (F.GridLinesMenu.Checked, F.StichPointsMenu.Checked)
         G.Selected = False
         F.GridLinesMenu.Checked = False
         F.StichPointsMenu.Checked = False
@@ -237,8 +182,8 @@ Public Class StartTests
     <Fact>
     Public Sub MakeObjectWrapsTheSelectionAndExplodeObjectPutsItBackWhereTheObjectNowIs()
         Dim F = Started(), C = NewCanvas()
-        AddLine(C, 10, 20, 60, 20)
-        AddLine(C, 10, 80, 60, 40)
+        Line(C, True, 10, 20, 60, 20)
+        Line(C, True, 10, 80, 60, 40)
         F.MakeObject()
         Dim O = C.MyGraphicObjects.Single
         Assert.Equal("Object", O.TypeOfStichLine)
@@ -254,8 +199,8 @@ Public Class StartTests
     <Fact>
     Public Sub SavingObjectChangesWritesTheEditBackAndClosesTheEditDocument()
         Dim F = Started(), C = NewCanvas(), Original = MyNewCurrentDocument
-        AddLine(C, 0, 0, 50, 0)
-        AddLine(C, 0, 10, 50, 10)
+        Line(C, True, 0, 0, 50, 0)
+        Line(C, True, 0, 10, 50, 10)
         F.MakeObject()
         Original.EditObjectNow()
         Dim Edit = MyNewCurrentDocument
@@ -269,7 +214,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub ForceUpdateFlagsEveryGraphicAndChildForRebuilding()
-        Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 50, 0)
+        Dim F = Started(), C = NewCanvas(), G = Line(C, True, 0, 0, 50, 0)
         C.UpdateUndoBuffer()
         G.PathPoints(1) = New PointF(100, 0)
         F.ForceUpdate()
@@ -279,7 +224,7 @@ Public Class StartTests
     <Fact>
     Public Sub NewTextAndFontLettersMoveToTheOrigin()
         Dim F = Started(), C = NewCanvas()
-        AddLine(C, 30, -20, 70, -80)
+        Line(C, True, 30, -20, 70, -80)
         Dim R As RectangleF
         F.MoveObjectsToOrigin(True, True, 0, 0)
         C.GetMaxRectangle(R)
@@ -338,7 +283,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub DefaultsTakeTheSelectedObjectForNewObjects()
-        Dim F = Started(), C = NewCanvas(), G = AddLine(C, 0, 0, 10, 0)
+        Dim F = Started(), C = NewCanvas(), G = Line(C, True, 0, 0, 10, 0)
         G.Spacing = 7
         WhenOpen(Of DefaultsForm)(Sub(D)
                                       D.UseSelectedButton.PerformClick()

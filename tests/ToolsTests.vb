@@ -1,45 +1,11 @@
-Imports System.Reflection
-
 Public Class ToolsTests
-    ' A shown document on the main window at zoom 1 from (200, 200): a pixel is a design unit.
-    Private Shared Function NewCanvas() As CanvasControl
-        If MyTopForm Is Nothing OrElse MyTopForm.IsDisposed Then MyTopForm = New TopForm
-        If Misc.BrotherThreadColors.Count = 0 Then Misc.BuildColorTable()
-        MyNewCurrentDocument = New MyDocument
-        MyNewCurrentDocument.Show()
-        MyNewCurrentDocument.MyCanvasControl.CurrentZoomValue = 1
-        MyNewCurrentDocument.MyCanvasControl.CanvasStartX = 200 : MyNewCurrentDocument.MyCanvasControl.CanvasStartY = 200
-        Return MyNewCurrentDocument.MyCanvasControl
-    End Function
-
-    ' Raises a canvas mouse event (Down, Move or Up) at design point (X, Y).
-    Private Shared Sub Mouse(C As CanvasControl, Kind As String, Button As MouseButtons, X As Single, Y As Single)
-        GetType(Control).GetMethod("OnMouse" & Kind, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {New MouseEventArgs(Button, 1, CInt(C.CanvasStartX + X), CInt(C.CanvasStartY + Y), 0)})
-    End Sub
-
-    Private Shared Function Line(C As CanvasControl, ParamArray Xy() As Single) As GraphicOject
-        C.CreateNewGraphObject()
-        For i = 0 To Xy.Length - 1 Step 2
-            C.AddPointsToCurrentGraphic(New PointF(Xy(i), Xy(i + 1)))
-        Next
-        C.MyGraphicObjects.Add(C.MyCurrentGraphObject)
-        C.MyCurrentGraphObject = Nothing
-        C.UpdateUndoBuffer()
-        Return C.MyGraphicObjects.Last
-    End Function
-
-    ' The points as "x,y x,y ...", to one decimal.
-    Private Shared Function Pts(P As IEnumerable(Of PointF)) As String
-        Return String.Join(" ", P.Select(Function(Q) $"{Q.X:0.#},{Q.Y:0.#}"))
-    End Function
-
     Private Shared Function Dist(A As PointF, B As PointF) As Single
         Return CSng(Math.Sqrt((A.X - B.X) ^ 2 + (A.Y - B.Y) ^ 2))
     End Function
 
     <Fact>
     Public Sub CircleIsAClosedStitchedCurveAboutTheClickedCentreThroughTheSecondClick()
-        Dim C = NewCanvas()
+        Dim C = NewCanvas(1, 200, 200)
         MyTopForm.CircleMenu.PerformClick()
         Mouse(C, "Down", MouseButtons.Left, 50, 60)
         Mouse(C, "Down", MouseButtons.Left, 80, 100)
@@ -55,7 +21,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub FreehandByLengthLaysPointsAtTheSetLengthOnlyWhileTheButtonIsDown()
-        Dim C = NewCanvas()
+        Dim C = NewCanvas(1, 200, 200)
         MyTopForm.FreehandLengthText.Text = "2"
         MyTopForm.FreeHandByLengthMenu.PerformClick()
         Mouse(C, "Down", MouseButtons.Left, 0, 0)
@@ -69,7 +35,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub ZigZagSwingsAcrossTheStroke()
-        Dim C = NewCanvas()
+        Dim C = NewCanvas(1, 200, 200)
         MyTopForm.FreehandLengthText.Text = "3"
         MyTopForm.FreehandStitchesByMinuteText.Text = "60000"
         MyTopForm.ZigZagByStitchesPerMinuteFixedWidthMenu.PerformClick()
@@ -83,8 +49,8 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub PercentagePointGoesOnTheClickedSegmentAtThatPercentage()
-        Dim C = NewCanvas()
-        Dim G = Line(C, 0, 0, 100, 0, 100, 100, 0, 100)
+        Dim C = NewCanvas(1, 200, 200)
+        Dim G = Line(C, False, 0, 0, 100, 0, 100, 100, 0, 100)
         G.Closed = True
         MyTopForm.SplitCurvePercentageText.Text = "25"
         MyTopForm.PickAPercentagePointOnCurveMenuItem.PerformClick()
@@ -96,7 +62,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub PointPickedOnACurveKeepsItsShape()
-        Dim C = NewCanvas()
+        Dim C = NewCanvas(1, 200, 200)
         C.AddCircle(New PointF(0, 0), New PointF(100, 0))
         MyTopForm.PickAPointOnCurveMenu.PerformClick()
         Mouse(C, "Down", MouseButtons.Left, 71, 71)
@@ -110,8 +76,8 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub TangentIsMadeAndRemoved()
-        Dim C = NewCanvas()
-        Dim G = Line(C, 0, 0, 20, 20, 40, 20, 50, 0, 60, 30, 90, 20, 100, 0)
+        Dim C = NewCanvas(1, 200, 200)
+        Dim G = Line(C, False, 0, 0, 20, 20, 40, 20, 50, 0, 60, 30, 90, 20, 100, 0)
         For Each i In {1, 2, 4, 5} : G.PointTypes(i) = "ControlPoint" : Next
         MyTopForm.MakeTangentMenu.PerformClick()
         Mouse(C, "Down", MouseButtons.Left, 51, 1)
@@ -125,17 +91,12 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub OffsetCurveAddsACopyAtTheSetDistance()
-        Dim C = NewCanvas()
+        Dim C = NewCanvas(1, 200, 200)
         C.AddCircle(New PointF(0, 0), New PointF(100, 0))
-        Dim Answer As New Timer With {.Interval = 50}
-        AddHandler Answer.Tick, Sub()
-                                    Dim F = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(X) X.Text = "Offset Curve")
-                                    If F Is Nothing Then Return
-                                    Answer.Stop()
-                                    F.Controls.OfType(Of TextBox).Single.Text = "3"
-                                    F.AcceptButton.PerformClick()
-                                End Sub
-        Answer.Start()
+        WhenOpen(Of Form)(Sub(F)
+                              F.Controls.OfType(Of TextBox).Single.Text = "3"
+                              F.AcceptButton.PerformClick()
+                          End Sub, Function(X) X.Text = "Offset Curve")
         MyTopForm.OffsetCurveMenu.PerformClick()
         Mouse(C, "Down", MouseButtons.Left, 0, 101)
         Dim Copy = C.MyGraphicObjects(1)
@@ -148,8 +109,8 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub MazeRouteGoesAroundTheWall()
-        Dim C = NewCanvas()
-        Line(C, 50, -100, 50, 100)
+        Dim C = NewCanvas(1, 200, 200)
+        Line(C, False, 50, -100, 50, 100)
         MyTopForm.MazeToolStripMenuItem.Visible = True
         MyTopForm.MazeToolStripMenuItem.PerformClick()
         Mouse(C, "Down", MouseButtons.Left, 0, 0)
@@ -161,8 +122,8 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub LetterIsEditedAndSavedBack()
-        Dim C = NewCanvas()
-        Dim Part = Line(C, 0, 0, 10, 0)
+        Dim C = NewCanvas(1, 200, 200)
+        Dim Part = Line(C, False, 0, 0, 10, 0)
         Dim Letter As New GraphicOject With {.TypeOfStichLine = "EmbroideryFont", .LetterID = "A", .Selected = True}
         Letter.ChildGraphic.Add(Part)
         C.MyGraphicObjects(0) = Letter
