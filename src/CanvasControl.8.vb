@@ -641,8 +641,8 @@ Partial Public Class CanvasControl
                     End If
 
                     ' Handle highlighting is left out while section orders are edited, so it does
-                    ' not cover the section colours.
-                    If DrawControlPoints = True Then
+                    ' not cover the section colours. Without "all curve handles" only selected graphics show theirs.
+                    If DrawControlPoints = True And (Graphic.Selected Or MyTopForm.CurveHandlesMenu.Checked) Then
                         If EditingSectionOrders = False Then
                             If Not IsNothing(OffScreenGraphics) Then
                                 HighlightWhichHandleOver(Me, Graphic, OffScreenGraphics)

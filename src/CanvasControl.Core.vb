@@ -119,6 +119,7 @@ Partial Public Class CanvasControl
             DrawPathAlreadyCreated(MyGraphicObjects(i), If(i > 0, MyGraphicObjects(i - 1), Nothing), Gr, DrawControlPoints, Nothing)
         Next
         If Creating IsNot Nothing Then DrawCreating(Gr, Creating)
+        DrawGuides(Gr, DrawControlPoints)
         Gr.Dispose()
         Dim Doc = TryCast(FindForm(), MyDocument)
         If Doc Is Nothing Then Exit Sub
@@ -268,7 +269,7 @@ Partial Public Class CanvasControl
     End Function
 
     Private Function UnitNormal(ByVal A As PointF, ByVal B As PointF) As PointF
-        Dim L = Math.Sqrt((B.X - A.X) ^ 2 + (B.Y - A.Y) ^ 2)
+        Dim L = Distance(A, B)
         If L = 0 Then Return New PointF(0, 0)
         Return New PointF(CSng(-(B.Y - A.Y) / L), CSng((B.X - A.X) / L))
     End Function
@@ -396,7 +397,7 @@ Partial Public Class CanvasControl
     ' Bounds in design units; FirstTimeThrough starts R afresh, otherwise R grows to take G in.
     Public Sub GetMaxRectangle(ByRef R As RectangleF, ByVal G As GraphicOject, ByVal FirstTimeThrough As Boolean)
         Dim P = If(G.PathPoints.Count > 0, G.PathPoints, G.StichLinePoints)
-        Dim B = RectangleF.FromLTRB(P.Min(Function(Q) Q.X), P.Min(Function(Q) Q.Y), P.Max(Function(Q) Q.X), P.Max(Function(Q) Q.Y))
+        Dim B = PointBounds(P)
         R = If(FirstTimeThrough, B, RectangleF.Union(R, B))
     End Sub
 

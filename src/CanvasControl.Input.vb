@@ -15,7 +15,8 @@ Partial Public Class CanvasControl
     ''' <summary>
     ''' Sets CurrentMousePoint (screen; snapped to end points while Ctrl is held, kept level or
     ''' upright with Shift while creating), its design point, and that point on the grid when
-    ''' SnapToHoopMenu is checked (SnapDistance in grid units), else the design point itself.
+    ''' SnapToHoopMenu is checked (SnapDistance in grid units), else the design point itself; while
+    ''' drawing with SnapToStitchMarkerMenu checked, the stitch guide marker point instead.
     ''' </summary>
     Public Sub SetMousePoints(ByVal Location As Point)
         CurrentMousePoint = New PointF(Location.X, Location.Y)
@@ -28,6 +29,8 @@ Partial Public Class CanvasControl
             Dim S As Single = AppSettings.Grid.SnapDistance * If(AppSettings.Grid.Units = 1, 254, 10)
             CurrentSnapToGridTransformedMousePoint = New PointF(CSng(Round(CurrentTransformedMousePoint.X / S) * S), CSng(Round(CurrentTransformedMousePoint.Y / S) * S))
         End If
+        Dim M As PointF
+        If StartUp.MyTopForm.SnapToStitchMarkerMenu.Checked AndAlso GuideMarkerPoint(M) Then CurrentSnapToGridTransformedMousePoint = M
     End Sub
 
     ' Arrow keys nudge the selection instead of moving the focus on.

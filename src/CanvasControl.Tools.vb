@@ -66,20 +66,6 @@ Partial Public Class CanvasControl
         If g.PathPoints.Count > Count Then DrawJustObjects(False)
     End Sub
 
-    Private Function Distance(ByVal a As PointF, ByVal b As PointF) As Single
-        Return CSng(Sqrt((a.X - b.X) ^ 2 + (a.Y - b.Y) ^ 2))
-    End Function
-
-    ''' <summary>
-    ''' Adds a point at Index (the end by default), keeping PathPoints, PointTypes and NodeSnaps index-parallel.
-    ''' </summary>
-    Public Sub AddPathPoint(ByVal g As GraphicOject, ByVal p As PointF, ByVal PointType As String, Optional ByVal Index As Integer = -1)
-        If Index < 0 Then Index = g.PathPoints.Count
-        g.PathPoints.Insert(Index, p)
-        g.PointTypes.Insert(Index, PointType)
-        g.NodeSnaps.Insert(Index, New NodeSnapsClass)
-    End Sub
-
     ''' <summary>
     ''' Adds MyCurrentGraphObject to the document and saves undo.
     ''' </summary>

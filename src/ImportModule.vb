@@ -5,17 +5,9 @@ Module ImportModule
     Private Function NewImportedGraphic(ByVal ColorNumber As Integer) As GraphicOject
         Dim g As New GraphicOject
         g.InitializeNonSerialiableComponents()
-        g.SetToDefaults()
-        g.ColorNumber = ColorNumber
-        g.Color = getColorFromIndex(ColorNumber)
+        g.SetToDefaults(ColorNumber, getColorFromIndex(ColorNumber))
         Return g
     End Function
-
-    Private Sub AddPoint(ByVal g As GraphicOject, ByVal p As PointF, ByVal PointType As String)
-        g.PathPoints.Add(p)
-        g.PointTypes.Add(PointType)
-        g.NodeSnaps.Add(New NodeSnapsClass)
-    End Sub
 
     ''' <summary>
     ''' One object per colour run of a PES (or PEC) file: its path points are the file's stitches,
@@ -28,7 +20,7 @@ Module ImportModule
         For Each b As StitchBlocks In ReadPec(Data, PecStart)
             Dim g As GraphicOject = NewImportedGraphic(If(b.colorindex >= 1 And b.colorindex <= 64, b.colorindex, FindMatchingColor(getColorFromIndex(b.colorindex), BrotherThreadColors.ToArray)))
             For Each p As Point In b.Mypoints
-                AddPoint(g, p, "EndPoint")
+                AddPathPoint(g, p, "EndPoint")
             Next
             g.TypeOfStichLine = "AsDrawnSingle"
             Result.Add(g)
@@ -80,7 +72,7 @@ Module ImportModule
                     StartPoint = Cur
                     g = NewImportedGraphic(ColorNumber)
                     Result.Add(g)
-                    AddPoint(g, Cur, "EndPoint")
+                    AddPathPoint(g, Cur, "EndPoint")
                 End If
                 Select Case Upper
                     Case "M"c
@@ -89,13 +81,13 @@ Module ImportModule
                     Case "L"c, "A"c
                         If Upper = "A"c Then i += 5
                         Cur = Pt()
-                        AddPoint(g, Cur, "EndPoint")
+                        AddPathPoint(g, Cur, "EndPoint")
                     Case "H"c
                         Cur = New PointF(Num() + Base.X, Cur.Y)
-                        AddPoint(g, Cur, "EndPoint")
+                        AddPathPoint(g, Cur, "EndPoint")
                     Case "V"c
                         Cur = New PointF(Cur.X, Num() + Base.Y)
-                        AddPoint(g, Cur, "EndPoint")
+                        AddPathPoint(g, Cur, "EndPoint")
                     Case "C"c, "S"c
                         Dim c1 As PointF = If(Upper = "C"c, Pt(), If(LastCmd = "C"c Or LastCmd = "S"c, Reflect, Cur))
                         LastControl = Pt()
@@ -106,7 +98,7 @@ Module ImportModule
                         AddBezier(g, New PointF(Cur.X + 2 / 3.0F * (LastControl.X - Cur.X), Cur.Y + 2 / 3.0F * (LastControl.Y - Cur.Y)), New PointF(p.X + 2 / 3.0F * (LastControl.X - p.X), p.Y + 2 / 3.0F * (LastControl.Y - p.Y)), p, Cur)
                     Case "Z"c
                         If g IsNot Nothing Then
-                            If g.PathPoints.Last <> StartPoint Then AddPoint(g, StartPoint, "EndPoint")
+                            If g.PathPoints.Last <> StartPoint Then AddPathPoint(g, StartPoint, "EndPoint")
                             g.Closed = True
                         End If
                         Cur = StartPoint
@@ -122,9 +114,9 @@ Module ImportModule
     End Function
 
     Private Sub AddBezier(ByVal g As GraphicOject, ByVal c1 As PointF, ByVal c2 As PointF, ByVal p As PointF, ByRef Cur As PointF)
-        AddPoint(g, c1, "ControlPoint")
-        AddPoint(g, c2, "ControlPoint")
-        AddPoint(g, p, "EndPoint")
+        AddPathPoint(g, c1, "ControlPoint")
+        AddPathPoint(g, c2, "ControlPoint")
+        AddPathPoint(g, p, "EndPoint")
         Cur = p
     End Sub
 

@@ -115,8 +115,7 @@ Module Misc
     Public Sub CreateBoundingBoxHandlePath(ByVal canvas As CanvasControl, ByVal g As GraphicOject)
         g.BoundingBoxHandlePath = New List(Of GraphicsPath)
         If g.PathPoints.Count = 0 Then Exit Sub
-        Dim x0 = g.PathPoints.Min(Function(p) p.X), y0 = g.PathPoints.Min(Function(p) p.Y)
-        g.BoundingBoxRectangle = New RectangleF(x0, y0, g.PathPoints.Max(Function(p) p.X) - x0, g.PathPoints.Max(Function(p) p.Y) - y0)
+        g.BoundingBoxRectangle = PointBounds(g.PathPoints)
         Dim s As Single = 8 / canvas.CurrentZoomValue
         Dim b As RectangleF = g.BoundingBoxRectangle
         For Each f In {0, 0.5F, 1}
@@ -144,6 +143,24 @@ Module Misc
         Next
     End Sub
 
+    ''' <summary>
+    ''' Adds a point at Index (the end by default), keeping PathPoints, PointTypes and NodeSnaps index-parallel.
+    ''' </summary>
+    Public Sub AddPathPoint(ByVal g As GraphicOject, ByVal p As PointF, ByVal PointType As String, Optional ByVal Index As Integer = -1)
+        If Index < 0 Then Index = g.PathPoints.Count
+        g.PathPoints.Insert(Index, p)
+        g.PointTypes.Insert(Index, PointType)
+        g.NodeSnaps.Insert(Index, New NodeSnapsClass)
+    End Sub
+
+    Public Function Distance(ByVal a As PointF, ByVal b As PointF) As Single
+        Return CSng(Math.Sqrt((a.X - b.X) ^ 2 + (a.Y - b.Y) ^ 2))
+    End Function
+
+    Public Function PointBounds(ByVal pts As IEnumerable(Of PointF)) As RectangleF
+        Return RectangleF.FromLTRB(pts.Min(Function(p) p.X), pts.Min(Function(p) p.Y), pts.Max(Function(p) p.X), pts.Max(Function(p) p.Y))
+    End Function
+
     Public Function IsOdd(ByVal n As Integer) As Boolean
         Return n Mod 2 <> 0
     End Function
@@ -167,8 +184,7 @@ Module Misc
                 m.RotateAt(angle, c)
                 m.TransformPoints(pts)
             End Using
-            Dim x0 = pts.Min(Function(p) p.X), y0 = pts.Min(Function(p) p.Y)
-            r = New RectangleF(x0, y0, pts.Max(Function(p) p.X) - x0, pts.Max(Function(p) p.Y) - y0)
+            r = PointBounds(pts)
         End If
         box(0) = c
         box(1) = New PointF(r.Left, r.Top)

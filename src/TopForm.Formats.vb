@@ -33,24 +33,22 @@ Partial Public Class TopForm
         Return Dialog.FileName
     End Function
 
-    '   Outputs a PES Brother file
-    Private Sub PESMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PESMenu.Click
+    '   Outputs a PES or PEC Brother file
+    Private Sub ExportBrotherFile(ByVal Format As String, ByVal Writer As Action(Of List(Of GraphicOject), String))
         Try
-            If Not ExportAllowed("PES") Then Exit Sub
-            Dim FileName As String = AskFileName(New SaveFileDialog, "Brother files (*.pes)|*.pes")
-            If FileName <> "" Then ExportPESFile(MyNewCurrentDocument.MyCanvasControl.OrderGraphicByColor, FileName)
+            If Not ExportAllowed(Format) Then Exit Sub
+            Dim FileName As String = AskFileName(New SaveFileDialog, "Brother files (*." & LCase(Format) & ")|*." & LCase(Format))
+            If FileName <> "" Then Writer(MyNewCurrentDocument.MyCanvasControl.OrderGraphicByColor, FileName)
         Catch ex As Exception
         End Try
     End Sub
 
-    '   Outputs a PEC Brother file
+    Private Sub PESMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PESMenu.Click
+        ExportBrotherFile("PES", AddressOf ExportPESFile)
+    End Sub
+
     Private Sub ExportFilePECMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportFilePECMenu.Click
-        Try
-            If Not ExportAllowed("PEC") Then Exit Sub
-            Dim FileName As String = AskFileName(New SaveFileDialog, "Brother files (*.pec)|*.pec")
-            If FileName <> "" Then ExportPECFile(MyNewCurrentDocument.MyCanvasControl.OrderGraphicByColor, FileName)
-        Catch ex As Exception
-        End Try
+        ExportBrotherFile("PEC", AddressOf ExportPECFile)
     End Sub
 
     Private Sub ImportFilePESMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportFilePESMenu.Click
@@ -68,12 +66,7 @@ Partial Public Class TopForm
     ''' </summary>
     Public Sub AddImportedObjects(ByVal Objects As List(Of GraphicOject))
         If IsNothing(MyNewCurrentDocument) Then CreateNewDocument()
-        For Each g As GraphicOject In Objects
-            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Add(g)
-            g.ID = MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Count
-            g.PathNeedsUpdate = True
-            g.StichesNeedUpdate = True
-        Next
+        MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.AddRange(Objects)
         MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
     End Sub
 

@@ -93,9 +93,6 @@ Partial Public Class TopForm
             If IsNothing(Graphic) Then Exit Sub
             Canvas.MyCurrentGraphObject = Nothing
             If Graphic.PathPoints.Count > 1 Then
-                Graphic.ID = Canvas.MyGraphicObjects.Count + 1
-                Graphic.PathNeedsUpdate = True
-                Graphic.StichesNeedUpdate = True
                 Canvas.MyGraphicObjects.Add(Graphic)
                 Canvas.UpdateUndoBuffer()
             End If
@@ -283,6 +280,14 @@ Partial Public Class TopForm
         Next
     End Sub
 
+    ''' <summary>Takes the selected graphics, construction lines excepted, out of the canvas, in their order.</summary>
+    Private Function TakeSelected(ByVal Canvas As CanvasControl) As List(Of GraphicOject)
+        Dim Picked As Predicate(Of GraphicOject) = Function(G) G.Selected And Not G.ConstructionLine
+        Dim Taken As List(Of GraphicOject) = Canvas.MyGraphicObjects.FindAll(Picked)
+        Canvas.MyGraphicObjects.RemoveAll(Picked)
+        Return Taken
+    End Function
+
     ''' <summary>
     ''' Wraps the selected graphics into one "Object": PathPoints 0-3 are the corners of their bounds,
     ''' the children are kept relative to corner 3, as the stitch generator places them.
@@ -292,13 +297,7 @@ Partial Public Class TopForm
             Dim Canvas As CanvasControl = MyNewCurrentDocument.MyCanvasControl
             Dim Bounds As New RectangleF
             Canvas.GetMaxRectangle(Bounds)
-            Dim Holder As New GraphicOject
-            For I As Integer = Canvas.MyGraphicObjects.Count - 1 To 0 Step -1
-                If Canvas.MyGraphicObjects(I).Selected And Not Canvas.MyGraphicObjects(I).ConstructionLine Then
-                    Holder.ChildGraphic.Insert(0, Canvas.MyGraphicObjects(I))
-                    Canvas.MyGraphicObjects.RemoveAt(I)
-                End If
-            Next
+            Dim Holder As New GraphicOject With {.ChildGraphic = TakeSelected(Canvas)}
             If Holder.ChildGraphic.Count = 0 Then Exit Sub
             Dim Shift As New Matrix
             Shift.Translate(-Bounds.Left, -Bounds.Bottom)
@@ -310,16 +309,11 @@ Partial Public Class TopForm
             NewObject.SetToDefaults(CurrentColorNumber, getColorFromIndex(CurrentColorNumber))
             NewObject.TypeOfStichLine = "Object"
             For Each Corner As PointF In {New PointF(Bounds.Left, Bounds.Top), New PointF(Bounds.Right, Bounds.Top), New PointF(Bounds.Right, Bounds.Bottom), New PointF(Bounds.Left, Bounds.Bottom)}
-                NewObject.PathPoints.Add(Corner)
-                NewObject.PointTypes.Add("EndPoint")
-                NewObject.NodeSnaps.Add(New NodeSnapsClass)
+                AddPathPoint(NewObject, Corner, "EndPoint")
             Next
             NewObject.OriginalBoundingRectangle = Bounds
             NewObject.ChildGraphic.Add(Holder)
-            NewObject.ID = Canvas.MyGraphicObjects.Count + 1
             NewObject.Selected = True
-            NewObject.PathNeedsUpdate = True
-            NewObject.StichesNeedUpdate = True
             Canvas.MyGraphicObjects.Add(NewObject)
             Canvas.UpdateUndoBuffer()
         Catch ex As Exception
@@ -337,8 +331,7 @@ Partial Public Class TopForm
                     Dim Place As New Matrix
                     Place.Translate(P(3).X, P(3).Y)
                     Place.Rotate(CSng(Math.Atan2(P(2).Y - P(3).Y, P(2).X - P(3).X) * 180 / Math.PI))
-                    Place.Scale(CSng(Math.Sqrt((P(1).X - P(0).X) ^ 2 + (P(1).Y - P(0).Y) ^ 2) / Graphic.OriginalBoundingRectangle.Width),
-                                CSng(Math.Sqrt((P(3).X - P(0).X) ^ 2 + (P(3).Y - P(0).Y) ^ 2) / Graphic.OriginalBoundingRectangle.Height))
+                    Place.Scale(Distance(P(0), P(1)) / Graphic.OriginalBoundingRectangle.Width, Distance(P(0), P(3)) / Graphic.OriginalBoundingRectangle.Height)
                     Canvas.MyGraphicObjects.RemoveAt(I)
                     Dim Children As List(Of GraphicOject) = Graphic.ChildGraphic(0).ChildGraphic
                     For N As Integer = Children.Count - 1 To 0 Step -1
@@ -347,9 +340,6 @@ Partial Public Class TopForm
                         Canvas.MyGraphicObjects.Insert(I, Children(N))
                     Next
                 End If
-            Next
-            For I As Integer = 0 To Canvas.MyGraphicObjects.Count - 1
-                Canvas.MyGraphicObjects(I).ID = I + 1
             Next
             Canvas.UpdateUndoBuffer()
         Catch ex As Exception
@@ -382,7 +372,6 @@ Partial Public Class TopForm
                                 MyNewCurrentDocument = ActiveMdiChild
                             End If
                             MyNewCurrentDocument.MyCanvasControl.UpdateObjectsNow()
-                            MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
                             Exit Sub
                         End If
                     Next
@@ -425,17 +414,9 @@ Partial Public Class TopForm
             NewLetter.SetToDefaults(CurrentColorNumber, getColorFromIndex(CurrentColorNumber))
             NewLetter.TypeOfStichLine = "EmbroideryFont"
             NewLetter.LetterID = Letter
-            For I As Integer = Canvas.MyGraphicObjects.Count - 1 To 0 Step -1
-                If Canvas.MyGraphicObjects(I).Selected And Not Canvas.MyGraphicObjects(I).ConstructionLine Then
-                    NewLetter.ChildGraphic.Insert(0, Canvas.MyGraphicObjects(I))
-                    Canvas.MyGraphicObjects.RemoveAt(I)
-                End If
-            Next
+            NewLetter.ChildGraphic = TakeSelected(Canvas)
             If NewLetter.ChildGraphic.Count = 0 Then Exit Sub
             Canvas.SetMaxEndOffset(NewLetter)
-            NewLetter.ID = Canvas.MyGraphicObjects.Count + 1
-            NewLetter.PathNeedsUpdate = True
-            NewLetter.StichesNeedUpdate = True
             Canvas.MyGraphicObjects.Add(NewLetter)
             Canvas.UpdateUndoBuffer()
         Catch ex As Exception
