@@ -44,14 +44,20 @@ Public Class CanvasTests
         Assert.Equal(3, StartUp.MyNewCurrentDocument.GraphicObjectThumbnailGrid.Rows.Count)
     End Sub
 
-    <Fact>
-    Public Sub UndoBringsBackOldPointsAndRedoTheNewOnes()
+    ' A line whose end was moved from (100, 0) to (100, 50), the move then undone.
+    Private Shared Function UndoneMove() As CanvasControl
         Dim C = NewCanvas()
         AddGraphic(C, "Single", False, 0, 0, 100, 0)
         C.UpdateUndoBuffer()
         C.MyGraphicObjects(0).PathPoints(1) = New PointF(100, 50)
         C.UpdateUndoBuffer()
         C.UndoOperation()
+        Return C
+    End Function
+
+    <Fact>
+    Public Sub UndoBringsBackOldPointsAndRedoTheNewOnes()
+        Dim C = UndoneMove()
         Assert.Equal(New PointF(100, 0), C.MyGraphicObjects(0).PathPoints(1))
         C.RedoOperation()
         Assert.Equal(New PointF(100, 50), C.MyGraphicObjects(0).PathPoints(1))
@@ -59,12 +65,7 @@ Public Class CanvasTests
 
     <Fact>
     Public Sub UndoneGraphicsShareNothingWithTheUndoStore()
-        Dim C = NewCanvas()
-        AddGraphic(C, "Single", False, 0, 0, 100, 0)
-        C.UpdateUndoBuffer()
-        C.MyGraphicObjects(0).PathPoints(1) = New PointF(100, 50)
-        C.UpdateUndoBuffer()
-        C.UndoOperation()
+        Dim C = UndoneMove()
         C.MyGraphicObjects(0).PathPoints(1) = New PointF(7, 7)
         C.RedoOperation()
         C.UndoOperation()

@@ -19,9 +19,9 @@ Public Class ExportTests
         Return G
     End Function
 
-    ' Two colours: red (5) from (0,0) right 10 and down 10, then blue (2) on to the right.
-    Private Shared Function Design() As List(Of GraphicOject)
-        Return New List(Of GraphicOject) From {Stitched(5, 0, 0, 10, 0, 10, 10), Stitched(2, 10, 10, 20, 10)}
+    ' Two colours: red (5) from (0,0) right 10 and down 10, then blue (2) on to the right and through the More x, y pairs.
+    Private Shared Function Design(ParamArray More() As Integer) As List(Of GraphicOject)
+        Return New List(Of GraphicOject) From {Stitched(5, 0, 0, 10, 0, 10, 10), Stitched(2, {10, 10, 20, 10}.Concat(More).ToArray)}
     End Function
 
     Private Shared Function Slice(B() As Byte, Start As Integer, Count As Integer) As Byte()
@@ -44,9 +44,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub ExpHasStitchesStopAndJumpsAndInfHasBigEndianColours()
-        Dim Objects = Design()
-        Objects(1).StichLinePoints.Add(New PointF(320, 10))
-        Objects(1).StitchLineInfo.Add(New StitchPointProperties(-1, 0, False, False, False, 0, 2))
+        Dim Objects = Design(320, 10)
         Dim F = Path.Combine(Dir, "e.exp")
         EXPOutputModule.ExportEXPFile(Objects, F, True)
         ' Y is written upwards; a stop between colours; the 300 move is three jumps and a stitch
@@ -75,9 +73,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub PecRoundTripKeepsStitchesColoursAndLongMoves()
-        Dim Objects = Design()
-        Objects(1).StichLinePoints.Add(New PointF(320, -90))
-        Objects(1).StitchLineInfo.Add(New StitchPointProperties(-1, 0, False, False, False, 0, 2))
+        Dim Objects = Design(320, -90)
         Dim F = Path.Combine(Dir, "p.pec")
         PesPECOutputModule.ExportPECFile(Objects, F)
         Dim B = File.ReadAllBytes(F)
@@ -104,9 +100,7 @@ Public Class ExportTests
 
     <Fact>
     Public Sub Vp3HasThreadsWithColoursAndBigEndianStitchRuns()
-        Dim Objects = Design()
-        Objects(1).StichLinePoints.Add(New PointF(320, 10))
-        Objects(1).StitchLineInfo.Add(New StitchPointProperties(-1, 0, False, False, False, 0, 2))
+        Dim Objects = Design(320, 10)
         Dim F = Path.Combine(Dir, "v.vp3")
         PesPECOutputModule.ExportVP3File(Objects, F)
         Dim B = File.ReadAllBytes(F)

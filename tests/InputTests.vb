@@ -1,15 +1,9 @@
 Imports System.Reflection
 
 Public Class InputTests
-    ' A shown document at zoom 2 from (100, 50), so screen and design points differ; the canvas has the focus.
+    ' A document at zoom 2 from (100, 50), so screen and design points differ; the canvas has the focus.
     Private Shared Function NewCanvas() As CanvasControl
-        If MyTopForm Is Nothing OrElse MyTopForm.IsDisposed Then MyTopForm = New TopForm
-        If Misc.BrotherThreadColors.Count = 0 Then Misc.BuildColorTable()
-        MyNewCurrentDocument = New MyDocument
-        MyNewCurrentDocument.Show()
-        Dim C = MyNewCurrentDocument.MyCanvasControl
-        C.CurrentZoomValue = 2
-        C.CanvasStartX = 100 : C.CanvasStartY = 50
+        Dim C = TestHost.NewCanvas(2, 100, 50)
         MyTopForm.SnapToHoopMenu.Checked = False
         Raise(C, "OnEnter", EventArgs.Empty)
         MyTopForm.SelectingItems()
@@ -18,11 +12,6 @@ Public Class InputTests
 
     Private Shared Sub Raise(Target As Control, Method As String, Args As EventArgs)
         GetType(Control).GetMethod(Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {Args})
-    End Sub
-
-    ' Raises a canvas mouse event (Down, Move or Up) over design point (X, Y).
-    Private Shared Sub Mouse(C As CanvasControl, Kind As String, Button As MouseButtons, X As Single, Y As Single)
-        Raise(C, "OnMouse" & Kind, New MouseEventArgs(Button, 1, CInt(C.CanvasStartX + X * 2), CInt(C.CanvasStartY + Y * 2), 0))
     End Sub
 
     Private Shared Sub Click(C As CanvasControl, ParamArray Xy() As Single)
@@ -35,22 +24,6 @@ Public Class InputTests
     Private Shared Sub Key(K As Keys)
         Raise(MyTopForm, "OnKeyDown", New KeyEventArgs(K))
     End Sub
-
-    Private Shared Function Line(C As CanvasControl, Selected As Boolean, ParamArray Xy() As Single) As GraphicOject
-        C.CreateNewGraphObject()
-        For i = 0 To Xy.Length - 1 Step 2
-            C.AddPointsToCurrentGraphic(New PointF(Xy(i), Xy(i + 1)))
-        Next
-        C.MyCurrentGraphObject.Selected = Selected
-        C.MyGraphicObjects.Add(C.MyCurrentGraphObject)
-        C.MyCurrentGraphObject = Nothing
-        C.UpdateUndoBuffer()
-        Return C.MyGraphicObjects.Last
-    End Function
-
-    Private Shared Function Pts(P As IEnumerable(Of PointF)) As String
-        Return String.Join(" ", P.Select(Function(Q) $"{Q.X:0.#},{Q.Y:0.#}"))
-    End Function
 
     <Fact>
     Public Sub LineOfThreeClicksEndedWithEnterBecomesAStitchedObject()

@@ -1,39 +1,20 @@
-Imports System.Reflection
-
 Public Class MenuTests
-    ' A shown document at zoom 1 from (200, 200) holding one selected line (0,0)-(100,0).
+    ' A document at zoom 1 from (200, 200) holding one selected line (0,0)-(100,0).
     Private Shared Function NewCanvas() As CanvasControl
-        If MyTopForm Is Nothing OrElse MyTopForm.IsDisposed Then MyTopForm = New TopForm
-        If Misc.BrotherThreadColors.Count = 0 Then Misc.BuildColorTable()
-        MyNewCurrentDocument = New MyDocument
-        MyNewCurrentDocument.Show()
-        Dim C = MyNewCurrentDocument.MyCanvasControl
-        C.CurrentZoomValue = 1
-        C.CanvasStartX = 200 : C.CanvasStartY = 200
-        C.CreateNewGraphObject()
-        C.AddPointsToCurrentGraphic(New PointF(0, 0))
-        C.AddPointsToCurrentGraphic(New PointF(100, 0))
-        C.MyGraphicObjects.Add(C.MyCurrentGraphObject)
-        C.MyCurrentGraphObject = Nothing
-        C.MyGraphicObjects(0).Selected = True
-        C.UpdateUndoBuffer()
+        Dim C = TestHost.NewCanvas(1, 200, 200)
+        Line(C, True, 0, 0, 100, 0)
         Return C
     End Function
-
-    ' A left click on the canvas at design point (X, Y).
-    Private Shared Sub Click(C As CanvasControl, X As Single, Y As Single)
-        For Each Kind In {"Down", "Up"}
-            GetType(Control).GetMethod("OnMouse" & Kind, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {New MouseEventArgs(MouseButtons.Left, 1, CInt(C.CanvasStartX + X), CInt(C.CanvasStartY + Y), 0)})
-        Next
-    End Sub
 
     <Fact>
     Public Sub MirrorInXEntersItsModeAndTwoClicksMirrorAboutTheSecondHandle()
         Dim C = NewCanvas()
         MyTopForm.MirrorCurveInXMenu.PerformClick()
         Assert.Equal(My.Resources.MirrorCurveInXStep1, MyTopForm.InstructionStatusBar.Text)
-        Click(C, 100, 0)
-        Click(C, 0, 0)
+        Mouse(C, "Down", MouseButtons.Left, 100, 0)
+        Mouse(C, "Up", MouseButtons.Left, 100, 0)
+        Mouse(C, "Down", MouseButtons.Left, 0, 0)
+        Mouse(C, "Up", MouseButtons.Left, 0, 0)
         Assert.Equal({0F, -100F}, C.MyGraphicObjects(0).PathPoints.Select(Function(P) P.X))
     End Sub
 

@@ -2,8 +2,10 @@
 Friend Module TestHost
     ' The folders the build ships beside the program (xunit runs a shadow copy of it).
     Sub New()
+        ' Settings are kept in a folder of this run, so what an earlier run saved can't change what the tests see.
+        CommonApplicationDataFolderLocation = IO.Path.Combine(IO.Path.GetTempPath(), "QuadaFenTests" & Process.GetCurrentProcess().Id)
         For Each Folder In {"FillPatterns", "Lettering", "StitchPatterns"}
-            IO.Directory.CreateDirectory(IO.Path.Combine(ApplicationDirectoryPath, Folder))
+            IO.Directory.CreateDirectory(ApplicationDirectoryPath & "\" & Folder)
         Next
     End Sub
 
