@@ -300,7 +300,6 @@ Partial Public Class TopForm
                 Graphic.StichesNeedUpdate = True
             End If
         Next
-        MyNewCurrentDocument.MyCanvasControl.UpdatePropertyGrid()
         MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
     End Sub
 
