@@ -185,7 +185,7 @@ Module DSTModule
         CurrentDSTYPos = 0
         'DST start
         If OnlyCount Then
-            st += 1
+            st += 2
         Else
             A = EncodeRecord(b1, 0, 0, DST_JUMP)
             MyWriter.Write(b1, 0, 3)
@@ -373,7 +373,8 @@ Module DSTModule
         Next
 
         If OnlyCount Then
-            st += 1
+            ' The end record and the co - 1 colour-change records.
+            st += co
         Else
 
             A = EncodeRecord(b1, 0, 0, DST_END)

@@ -112,8 +112,8 @@ Module PesPECOutputModule
     End Sub
 
     ''' <summary>
-    ''' The PEC section: label and colour table (512 bytes), sizes, the stitches as moves from the
-    ''' design origin, Y down, and one 48 x 38 thumbnail of the whole design and one per colour.
+    ''' The PEC section: label and colour table (512 bytes), sizes, the stitches as moves from the top
+    ''' left of the bounds, Y down, and one 48 x 38 thumbnail of the whole design and one per colour.
     ''' A coordinate fits one byte from -64 to 63, else two bytes of 12 bits; moves of 121 or more
     ''' are jumps. A colour change is FE B0 and a byte alternating 2 and 1; FF ends the list.
     ''' </summary>
@@ -125,7 +125,8 @@ Module PesPECOutputModule
         Head.AddRange(Enumerable.Repeat(CByte(&H20), 512 - Head.Count))
         file.Write(Head.ToArray, 0, 512)
         Dim Stitches As New List(Of Byte)
-        Dim x As Integer = 0, y As Integer = 0
+        Dim Bounds As Rectangle = StitchBlockGetBounds(pattern)
+        Dim x As Integer = Bounds.X, y As Integer = Bounds.Y
         For i As Integer = 0 To pattern.Count - 1
             If i > 0 Then Stitches.AddRange({&HFE, &HB0, CByte(If(IsOdd(i), 2, 1))})
             For Each p As Point In pattern(i).Mypoints
@@ -141,10 +142,9 @@ Module PesPECOutputModule
             Next
         Next
         Stitches.Add(&HFF)
-        Dim Bounds As Rectangle = StitchBlockGetBounds(pattern)
         binaryWriteShort(file, 0)
         binaryWriteShort(file, 20 + Stitches.Count)
-        file.Write({&H0, &H31, &HFF, &HF0}, 0, 4)
+        file.Write({CByte((20 + Stitches.Count) >> 16), &H31, &HFF, &HF0}, 0, 4)
         binaryWriteShort(file, Bounds.Width)
         binaryWriteShort(file, Bounds.Height)
         binaryWriteShort(file, &H1E0)
@@ -173,7 +173,7 @@ Module PesPECOutputModule
 
     ''' <summary>
     ''' Reads the stitches of the PEC section starting at PecStart: one block per colour, the points
-    ''' in the units and axes WritePec takes them.
+    ''' in the units and axes WritePec takes them, from the top left of the design's bounds.
     ''' </summary>
     Public Function ReadPec(ByVal Data() As Byte, ByVal PecStart As Integer) As List(Of StitchBlocks)
         Dim Blocks As New List(Of StitchBlocks)

@@ -35,7 +35,7 @@ Public Class ExportTests
         Dim B = File.ReadAllBytes(F)
         Dim Head = Text.Encoding.ASCII.GetString(B, 0, 512)
         Assert.StartsWith("LA:d   ", Head)
-        Assert.Contains("CO:  2" & vbCr, Head)
+        Assert.Contains("ST:      9" & vbCr & "CO:  2" & vbCr, Head)
         Assert.Contains("+X:   20" & vbCr & "-X:    0" & vbCr & "+Y:    0" & vbCr & "-Y:   10" & vbCr, Head)
         ' two start jumps, (0,0), +10 x (9+1), -10 y (Y up), colour change, (0,0), +10 x, end
         Assert.Equal(New Byte() {0, 0, &H83, 0, 0, &H83, 0, 0, 3, 5, 0, 3, &H50, 0, 3, 0, 0, &HC3, 0, 0, 3, 5, 0, 3, 0, 0, &HF3, &H1A}, Slice(B, 512, 28))
@@ -79,11 +79,15 @@ Public Class ExportTests
         Dim B = File.ReadAllBytes(F)
         Assert.Equal("#PEC0001LA:p" & Space(15) & vbCr, Text.Encoding.ASCII.GetString(B, 0, 28))
         Assert.Equal(New Byte() {1, 5, 2}, Slice(B, 8 + 48, 3))
-        Assert.Equal(New Byte() {&HFE, &HB0, 2, 0, 0, 10, 0, &H91, &H2C, &H9F, &H9C, &HFF}, Slice(B, 8 + 532 + 6, 12))
+        ' thumbnail offset (3 bytes), 31 FF F0, size 320 x 100, start at the top left (90 00 90 00)
+        Assert.Equal(New Byte() {39, 0, 0, &H31, &HFF, &HF0, 64, 1, 100, 0}, Slice(B, 8 + 514, 10))
+        Assert.Equal(New Byte() {&H90, 0, &H90, 0}, Slice(B, 8 + 528, 4))
+        ' (0,0) is 90 below the top left: a 12-bit move; the 300 x move is a jump
+        Assert.Equal(New Byte() {0, &H80, 90, 10, 0, 0, 10, &HFE, &HB0, 2, 0, 0, 10, 0, &H91, &H2C, &H9F, &H9C, &HFF}, Slice(B, 8 + 532, 19))
         Dim Blocks = PesPECOutputModule.ReadPec(B, 8)
         Assert.Equal({5, 2}, Blocks.Select(Function(k) k.colorindex))
-        Assert.Equal({New Point(10, 10), New Point(20, 10), New Point(320, -90)}, Blocks(1).Mypoints)
-        Assert.Equal(8 + 512 + 20 + 18 + 3 * 228, B.Length)
+        Assert.Equal({New Point(10, 100), New Point(20, 100), New Point(320, 0)}, Blocks(1).Mypoints)
+        Assert.Equal(8 + 512 + 20 + 19 + 3 * 228, B.Length)
     End Sub
 
     <Fact>
