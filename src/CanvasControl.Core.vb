@@ -144,8 +144,7 @@ Partial Public Class CanvasControl
 
     ' The hoop is centred on the design origin; grid sizes are millimetres (inches when Units = 1).
     Private Sub DrawHoopAndGrid(ByVal Gr As Graphics)
-        MakeSureAppSettingsAreNotZero()
-        Dim U As Single = If(AppSettings.Grid.Units = 1, 254, 10) * CurrentZoomValue
+        Dim U As Single = GridUnit() * CurrentZoomValue
         Dim W As Single = AppSettings.Grid.Width * U / 2, H As Single = AppSettings.Grid.Height * U / 2
         If StartUp.MyTopForm.GridLinesMenu.Checked Then
             For Each D In {AppSettings.Grid.MinorDivision, AppSettings.Grid.MajorDivision}

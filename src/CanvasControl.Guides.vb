@@ -31,16 +31,21 @@ Partial Public Class CanvasControl
         Dim D As Single = If(MyCurrentGraphObject.MultiHoop.Count > 0, MyCurrentGraphObject.MultiHoop(0).StitchDistanceGuideMarker, 0)
         If D <= 0 Then D = AppSettings.Defaults.StitchDistanceGuideMarker
         Dim P As PointF = MyCurrentGraphObject.PathPoints.Last, Q As PointF = CurrentTransformedMousePoint
-        Dim L As Single = CSng(Math.Sqrt((Q.X - P.X) ^ 2 + (Q.Y - P.Y) ^ 2))
+        Dim L As Single = Distance(P, Q)
         If D <= 0 Or L = 0 Then Return False
         M = New PointF(P.X + (Q.X - P.X) * D / L, P.Y + (Q.Y - P.Y) * D / L)
         Return True
     End Function
 
+    ' Design units per grid unit: a millimetre, or an inch when Units = 1 (zero grid settings get their defaults first).
+    Private Function GridUnit() As Single
+        MakeSureAppSettingsAreNotZero()
+        Return If(AppSettings.Grid.Units = 1, 254, 10)
+    End Function
+
     ' Ticks at the grid's minor and major divisions (mm or inch) from the design origin, major ones numbered; Y counts upwards.
     Private Sub DrawRuler(ByVal Gr As Graphics)
-        MakeSureAppSettingsAreNotZero()
-        Dim U As Single = If(AppSettings.Grid.Units = 1, 254, 10) * CurrentZoomValue, W = ClientSize.Width, H = ClientSize.Height
+        Dim U As Single = GridUnit() * CurrentZoomValue, W = ClientSize.Width, H = ClientSize.Height
         Dim F As New Font(Font.FontFamily, 6)
         Gr.FillRectangle(Brushes.WhiteSmoke, 0, 0, W, 20)
         Gr.FillRectangle(Brushes.WhiteSmoke, 0, 0, 20, H)

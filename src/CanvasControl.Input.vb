@@ -25,8 +25,7 @@ Partial Public Class CanvasControl
         CurrentTransformedMousePoint = New PointF((CurrentMousePoint.X - CanvasStartX) / CurrentZoomValue, (CurrentMousePoint.Y - CanvasStartY) / CurrentZoomValue)
         CurrentSnapToGridTransformedMousePoint = CurrentTransformedMousePoint
         If StartUp.MyTopForm.SnapToHoopMenu.Checked Then
-            MakeSureAppSettingsAreNotZero()
-            Dim S As Single = AppSettings.Grid.SnapDistance * If(AppSettings.Grid.Units = 1, 254, 10)
+            Dim S As Single = GridUnit() * AppSettings.Grid.SnapDistance
             CurrentSnapToGridTransformedMousePoint = New PointF(CSng(Round(CurrentTransformedMousePoint.X / S) * S), CSng(Round(CurrentTransformedMousePoint.Y / S) * S))
         End If
         Dim M As PointF
@@ -163,9 +162,9 @@ Partial Public Class CanvasControl
                 G.Angle -= Angle
             Next
         Else
-            Dim Before As Double = Sqrt((LastHandlePoint.X - Pivot.X) ^ 2 + (LastHandlePoint.Y - Pivot.Y) ^ 2)
+            Dim Before As Single = Distance(Pivot, LastHandlePoint)
             If Before = 0 Then Exit Sub
-            Dim F As Single = CSng(Sqrt((Q.X - Pivot.X) ^ 2 + (Q.Y - Pivot.Y) ^ 2) / Before)
+            Dim F As Single = Distance(Pivot, Q) / Before
             M.Translate(Pivot.X, Pivot.Y)
             M.Scale(F, F)
             M.Translate(-Pivot.X, -Pivot.Y)
@@ -383,7 +382,8 @@ Partial Public Class CanvasControl
         Else
             Dim S As List(Of PointF) = StartUp.MyTopForm.MyCurrentStichObject
             If S.Count = 0 Then Exit Sub
-            StartUp.MyTopForm.PasteStitches(Q.X - (S.Min(Function(P) P.X) + S.Max(Function(P) P.X)) / 2, Q.Y - (S.Min(Function(P) P.Y) + S.Max(Function(P) P.Y)) / 2)
+            R = PointBounds(S)
+            StartUp.MyTopForm.PasteStitches(Q.X - (R.Left + R.Right) / 2, Q.Y - (R.Top + R.Bottom) / 2)
         End If
         StartUp.MyTopForm.SelectingItems()
     End Sub
@@ -397,12 +397,8 @@ Partial Public Class CanvasControl
         Dim P, C, H As Integer, IsChild As Boolean
         If Not IsOverWhichCurveAndHandle(Me, P, C, H, IsChild) OrElse CheckIfAnObject(P) OrElse MyGraphicObjects(P).ConstructionLine Then Exit Sub
         Dim Part As GraphicOject = If(IsChild, MyGraphicObjects(P).ChildGraphic(C), MyGraphicObjects(P))
-        Dim Pts As List(Of PointF) = Part.PathPoints, Q As PointF = Pts(H)
-        If InX Then
-            Pts(H) = New PointF(Pts.Min(Function(X) X.X) + Pts.Max(Function(X) X.X) - Q.X, Q.Y)
-        Else
-            Pts(H) = New PointF(Q.X, Pts.Min(Function(X) X.Y) + Pts.Max(Function(X) X.Y) - Q.Y)
-        End If
+        Dim Pts As List(Of PointF) = Part.PathPoints, Q As PointF = Pts(H), B As RectangleF = PointBounds(Pts)
+        Pts(H) = If(InX, New PointF(B.Left + B.Right - Q.X, Q.Y), New PointF(Q.X, B.Top + B.Bottom - Q.Y))
         UpdateUndoBuffer()
     End Sub
 

@@ -55,8 +55,8 @@ Public Class StitchSimulatorForm
                         If Shaded IsNot Nothing Then
                             ' The picture has a 10 % margin around the stitches on the canvas's back colour.
                             Shaded.MakeTransparent(Canvas.BackColor)
-                            Dim Left As Single = Shown.StichLinePoints.Min(Function(P) P.X), Top As Single = Shown.StichLinePoints.Min(Function(P) P.Y)
-                            G.DrawImage(Shaded, Left - 0.1F * (Shown.StichLinePoints.Max(Function(P) P.X) - Left), Top - 0.1F * (Shown.StichLinePoints.Max(Function(P) P.Y) - Top))
+                            Dim R As RectangleF = PointBounds(Shown.StichLinePoints)
+                            G.DrawImage(Shaded, R.Left - 0.1F * R.Width, R.Top - 0.1F * R.Height)
                         End If
                         LastShaded = Clock.ElapsedMilliseconds
                     End If

@@ -66,17 +66,8 @@ Partial Public Class TopForm
             Case Keys.OemMinus, Keys.Subtract
                 Item = ZoomOutMenu
             Case Keys.D
-                ' While drawing, D deletes the last point as the right-click menu does.
-                Select Case Canvas.CurrentMode
-                    Case "Creating"
-                        Canvas.DeleteLastPointLineOrCurve()
-                        Canvas.DrawJustObjects(False)
-                    Case "CreatingColumn"
-                        Canvas.DeleteLastPointLineOrCurveColumn()
-                        Canvas.DrawJustObjects(False)
-                    Case Else
-                        Item = DeleteLineOrCurveBeforeMenu
-                End Select
+                ' While drawing, D deletes the last point as the tablet bar's button does.
+                Item = If(Canvas.CurrentMode = "Creating" Or Canvas.CurrentMode = "CreatingColumn", DeleteLastPointButton, CObj(DeleteLineOrCurveBeforeMenu))
             Case Keys.Enter
                 ' Enter applies the gathered spacing, else ends the drawing (Shift: and starts another).
                 Select Case Canvas.CurrentMode

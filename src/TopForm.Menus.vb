@@ -31,40 +31,11 @@ Partial Public Class TopForm
         End If
     End Sub
 
-    '   The licence checks every export carries (see MelcoEXPMenu_Click); True when the export must stop.
-    Private Function IsExportBlocked(ByVal Format As String) As Boolean
-        Select Case LicenseMode
-            Case 5
-                MsgBox("Your email address or key is not entered correctly. Restart QuadaFen and enter the correct information to enable " + Format + " output.")
-            Case 0
-                MsgBox("Your trial Of EmbroiderWare is not licensed yet.  Enter the license key to enable " + Format + " output.")
-            Case 2
-                MsgBox("Your trial of QuadaFen is expired.  You must install the purchased version of QuadaFen to enable " + Format + " output.")
-            Case 3
-                MsgBox("Your copy of QuadaFen is not licensed yet.  Enter the license key to enable " + Format + " output.")
-            Case 6
-                MsgBox("Your QuadaFen has been upgraded using an upgrade that is past your eligible free upgrade date " + LicensedDate + ".  Uninstall this upgrade and install an upgrade with a date that is earlier than " + LicensedDate + " to enable " + Format + " output.")
-            Case Else
-                Return False
-        End Select
-        Return True
-    End Function
-
-    '   Asks for the export file name and keeps its folder as the current directory; "" when cancelled.
-    Private Function AskExportFileName(ByVal Filter As String) As String
-        Dim SaveDialog As New SaveFileDialog
-        SaveDialog.Filter = Filter
-        SaveDialog.InitialDirectory = AppSettings.Defaults.CurrentDirectory
-        If SaveDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return ""
-        AppSettings.Defaults.CurrentDirectory = My.Computer.FileSystem.GetDirectoryInfo(SaveDialog.FileName).Parent.FullName
-        Return SaveDialog.FileName
-    End Function
-
     '   Plain DST: no EDR colour file.
     Private Sub DSTMenu_Click(sender As Object, e As EventArgs) Handles DSTMenu.Click
         Try
-            If IsExportBlocked("DST") Then Exit Sub
-            Dim FileName As String = AskExportFileName("Tajima files (*.DST)|*.DST")
+            If Not ExportAllowed("DST") Then Exit Sub
+            Dim FileName As String = AskFileName(New SaveFileDialog, "Tajima files (*.DST)|*.DST")
             If FileName <> "" Then ExportDSTFile(MyNewCurrentDocument.MyCanvasControl.OrderGraphicByColor, FileName, False)
         Catch ex As Exception
         End Try
@@ -73,8 +44,8 @@ Partial Public Class TopForm
     '   EXP+ (Bernina): the EXP file plus its .inf colour file.
     Private Sub ExportFileUSBEXPMenu_Click(sender As Object, e As EventArgs) Handles ExportFileUSBEXPMenu.Click
         Try
-            If IsExportBlocked("EXP+") Then Exit Sub
-            Dim FileName As String = AskExportFileName("Bernina (*.exp)|*.exp")
+            If Not ExportAllowed("EXP+") Then Exit Sub
+            Dim FileName As String = AskFileName(New SaveFileDialog, "Bernina (*.exp)|*.exp")
             If FileName <> "" Then ExportEXPFile(MyNewCurrentDocument.MyCanvasControl.OrderGraphicByColor, FileName, True)
         Catch ex As Exception
         End Try
@@ -88,7 +59,6 @@ Partial Public Class TopForm
             CopyGraphics()
             Paste(0, 0)
             If NewStitchType <> "" Then SetSelectedStitchType(NewStitchType) Else MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-            MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
         Catch ex As Exception
         End Try
     End Sub
@@ -148,7 +118,6 @@ Partial Public Class TopForm
                 End If
             Next
             MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-            MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
         Catch ex As Exception
         End Try
     End Sub
@@ -322,7 +291,6 @@ Partial Public Class TopForm
         Try
             Dim X As Single = AppSettings.MoveByDimension.NudgeX, Y As Single = AppSettings.MoveByDimension.NudgeY
             MyNewCurrentDocument.MyCanvasControl.NudgeObjects(If(sender Is PanLeftButton, -X, If(sender Is PanRightButton, X, 0)), If(sender Is PanUpButton, -Y, If(sender Is PanDownButton, Y, 0)))
-            MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
         Catch ex As Exception
         End Try
     End Sub
@@ -390,7 +358,6 @@ Partial Public Class TopForm
                 End If
             Next
             MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-            MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
         Catch ex As Exception
         End Try
     End Sub

@@ -18,6 +18,14 @@ Public Class FlagsTests
         Return B
     End Function
 
+    ' Whether Act changes any pixel the canvas draws.
+    Friend Shared Function ChangesDrawing(C As CanvasControl, Act As Action) As Boolean
+        Dim Before = Shot(C)
+        Act()
+        Dim After = Shot(C)
+        Return Enumerable.Range(0, C.Width * C.Height).Any(Function(i) Before.GetPixel(i Mod C.Width, i \ C.Width) <> After.GetPixel(i Mod C.Width, i \ C.Width))
+    End Function
+
     <Fact>
     Public Sub SnapToStitchMarkerPutsThePointAtTheMarkerOnlyWhenChecked()
         Dim C = Drawing()
@@ -34,11 +42,9 @@ Public Class FlagsTests
         C.MyGraphicObjects(0).Selected = True
         C.DrawJustObjects(True)
         For Each Item In {MyTopForm.CurveHandlesMenu, MyTopForm.QuickEditBoxMenu, MyTopForm.RulerMenu, MyTopForm.StitchDistanceGuideMarkerMenu}
-            Dim Before = Shot(C)
+            Dim Changed = ChangesDrawing(C, AddressOf Item.PerformClick)
             Item.PerformClick()
-            Dim After = Shot(C)
-            Item.PerformClick()
-            Assert.True(Enumerable.Range(0, C.Width * C.Height).Any(Function(i) Before.GetPixel(i Mod C.Width, i \ C.Width) <> After.GetPixel(i Mod C.Width, i \ C.Width)), Item.Name)
+            Assert.True(Changed, Item.Name)
         Next
     End Sub
 End Class

@@ -44,13 +44,9 @@ Public Class MenuTests
         Dim C = NewCanvas()
         MyTopForm.StichLinesMenu.Checked = True
         C.DrawJustObjects(True)
-        Dim Before As New Bitmap(C.Width, C.Height), After As New Bitmap(C.Width, C.Height)
-        C.DrawToBitmap(Before, New Rectangle(0, 0, C.Width, C.Height))
-        MyTopForm.ShowOrHideStitchesMenu.PerformClick()
-        C.DrawToBitmap(After, New Rectangle(0, 0, C.Width, C.Height))
+        Assert.True(FlagsTests.ChangesDrawing(C, AddressOf MyTopForm.ShowOrHideStitchesMenu.PerformClick))
         Assert.False(MyTopForm.StichLinesMenu.Checked)
         Assert.Same(MyTopForm.HideStitchesMenu.Image, MyTopForm.ShowOrHideStitchesMenu.Image)
-        Assert.Contains(Enumerable.Range(0, C.Width * C.Height), Function(i) Before.GetPixel(i Mod C.Width, i \ C.Width) <> After.GetPixel(i Mod C.Width, i \ C.Width))
     End Sub
 
     <Fact>
