@@ -12,14 +12,6 @@ Public Class LetterToolsTests
         Return L
     End Function
 
-    ' Types Text into the input box titled Title once it opens, and presses OK.
-    Private Shared Sub Answer(Title As String, Text As String)
-        WhenOpen(Of Form)(Sub(F)
-                              F.Controls.OfType(Of TextBox).Single.Text = Text
-                              F.AcceptButton.PerformClick()
-                          End Sub, Function(X) X.Text = Title)
-    End Sub
-
     <Fact>
     Public Sub MakeItALetterTurnsTheSelectionAtTheOriginIntoThatLetter()
         Dim C = NewCanvas(1, 200, 200)

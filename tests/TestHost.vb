@@ -21,6 +21,14 @@ Friend Module TestHost
         Tick.Start()
     End Sub
 
+    ' Types Text into the input box titled Title once it opens, and presses OK.
+    Sub Answer(Title As String, Text As String)
+        WhenOpen(Of Form)(Sub(F)
+                              F.Controls.OfType(Of TextBox).Single.Text = Text
+                              F.AcceptButton.PerformClick()
+                          End Sub, Function(X) X.Text = Title)
+    End Sub
+
     ' The program's default instance of TopForm (My.Forms.TopForm); Existing gives Nothing instead of making one.
     Function DefaultTopForm(Optional Existing As Boolean = False) As TopForm
         Dim Forms = GetType(TopForm).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)

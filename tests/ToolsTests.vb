@@ -93,10 +93,7 @@ Public Class ToolsTests
     Public Sub OffsetCurveAddsACopyAtTheSetDistance()
         Dim C = NewCanvas(1, 200, 200)
         C.AddCircle(New PointF(0, 0), New PointF(100, 0))
-        WhenOpen(Of Form)(Sub(F)
-                              F.Controls.OfType(Of TextBox).Single.Text = "3"
-                              F.AcceptButton.PerformClick()
-                          End Sub, Function(X) X.Text = "Offset Curve")
+        Answer("Offset Curve", "3")
         MyTopForm.OffsetCurveMenu.PerformClick()
         Mouse(C, "Down", MouseButtons.Left, 0, 101)
         Dim Copy = C.MyGraphicObjects(1)
