@@ -41,7 +41,7 @@ Public Class ToolsTests
         MyTopForm.ZigZagByStitchesPerMinuteFixedWidthMenu.PerformClick()
         Mouse(C, "Down", MouseButtons.Left, 0, 0)
         For X = 1 To 3
-            Threading.Thread.Sleep(5)
+            Threading.Thread.Sleep(30)
             Mouse(C, "Move", MouseButtons.Left, X * 10, 0)
         Next
         Assert.Equal("0,0 10,15 20,-15 30,15", Pts(C.MyCurrentGraphObject.PathPoints))
