@@ -187,7 +187,7 @@ Partial Public Class CanvasControl
         DrawJustObjects(True)
     End Sub
 
-    Private Sub MyDocument_MouseWheel(sender As Object, e As MouseEventArgs) Handles MyBase.MouseWheel
+    Private Sub MyDocument_MouseWheel(sender As Object, e As MouseEventArgs)
         StartUp.MyTopForm.UpdateMouseWheel(e.Delta)
     End Sub
 

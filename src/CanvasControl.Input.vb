@@ -207,7 +207,9 @@ Partial Public Class CanvasControl
                     AddPathPoint(MyCurrentGraphObject, Q, NextCurvePoint(CurrentBiezerPoint0, ColumnPoints0, Q))
                     StartUp.MyTopForm.InstructionStatusBar.Text = If(CurrentBiezerPoint0 = 3, My.Resources.CurveCreateStep1, My.Resources.CurveCreateStep2)
                 Else
-                    AddPointsToCurrentGraphic(Q)
+                    ' A line point ends a segment: a curve goes on from it.
+                    CurrentBiezerPoint0 = 0
+                    AddPathPoint(MyCurrentGraphObject, Q, NextCurvePoint(CurrentBiezerPoint0, ColumnPoints0, Q))
                 End If
             Case "CreatingColumn"
                 AddColumnPoint(Q)
@@ -345,16 +347,15 @@ Partial Public Class CanvasControl
             Dim Inside As PointF = G.ChildGraphic(0).PathPoints(Last)
             G.ChildGraphic(1).PathPoints(Last) = Q
             G.PathPoints(Last) = New PointF((Inside.X + Q.X) / 2, (Inside.Y + Q.Y) / 2)
-            If Curve Then
-                CurrentBiezerPoint1 = CurrentBiezerPoint0
-                If CurrentBiezerPoint1 = 1 Then ColumnPoints1.Clear()
-                ColumnPoints1.Add(Q)
-            End If
+            CurrentBiezerPoint1 = CurrentBiezerPoint0
+            If CurrentBiezerPoint1 = 1 Then ColumnPoints1.Clear()
+            ColumnPoints1.Add(Q)
             StartUp.MyTopForm.InstructionStatusBar.Text = If(Curve And (CurrentBiezerPoint0 = 1 Or CurrentBiezerPoint0 = 2), My.Resources.InsideCurveColumnControlPoint, My.Resources.InsideCurveColumnEndPoint)
         Else
             G.TypeOfStichLine = "Satin"
             G.SatinManual = True
-            Dim Type As String = If(Curve, NextCurvePoint(CurrentBiezerPoint0, ColumnPoints0, Q), "EndPoint")
+            If Not Curve Then CurrentBiezerPoint0 = 0
+            Dim Type As String = NextCurvePoint(CurrentBiezerPoint0, ColumnPoints0, Q)
             For Each Part In {G, G.ChildGraphic(0), G.ChildGraphic(1)}
                 AddPathPoint(Part, Q, Type)
             Next

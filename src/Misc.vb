@@ -47,6 +47,7 @@ Module Misc
     ''' </summary>
     Public Function RotatePoints(ByVal points As List(Of PointF), ByVal center As PointF, ByVal angle As Single) As List(Of PointF)
         Dim a() As PointF = points.ToArray
+        If a.Length = 0 Then Return New List(Of PointF)
         Using m As New Matrix
             m.RotateAt(angle, center)
             m.TransformPoints(a)
@@ -130,15 +131,28 @@ Module Misc
 
     ''' <summary>
     ''' Draws the handles of g and fills the one under the cursor, which becomes g.OverThisHandle.
+    ''' View > Handle IDs writes each handle's point index beside it; View > Control Point Tangents
+    ''' draws a dashed line from each control point to the end point of its Bezier segment.
     ''' </summary>
     Public Sub HighlightWhichHandleOver(ByVal canvas As CanvasControl, ByVal g As GraphicOject, ByVal gfx As Graphics)
         If g.HandlePath Is Nothing Then Exit Sub
-        For i As Integer = 0 To Math.Min(g.HandlePath.Count, g.PathPoints.Count) - 1
+        Dim n As Integer = Math.Min(g.HandlePath.Count, g.PathPoints.Count)
+        For i As Integer = 0 To n - 1
             If g.HandlePath(i).IsVisible(canvas.CurrentMousePoint) Then
                 g.OverThisHandle = i
                 gfx.FillPath(Brushes.Red, g.HandlePath(i))
             Else
                 gfx.DrawPath(Pens.Blue, g.HandlePath(i))
+            End If
+            Dim b As RectangleF = g.HandlePath(i).GetBounds
+            If StartUp.MyTopForm.HandleIDsMenu.Checked Then gfx.DrawString(CStr(i), canvas.Font, Brushes.Black, b.Right, b.Bottom)
+            If StartUp.MyTopForm.ControlPointTangentsMenu.Checked AndAlso i < g.PointTypes.Count AndAlso g.PointTypes(i) = "ControlPoint" Then
+                Dim e As Integer = If(i > 0 AndAlso g.PointTypes(i - 1) <> "ControlPoint", i - 1, i + 1)
+                If e >= n Then Continue For
+                Dim c As RectangleF = g.HandlePath(e).GetBounds
+                Using TangentPen As New Pen(Color.Gray) With {.DashStyle = DashStyle.Dash}
+                    gfx.DrawLine(TangentPen, b.X + b.Width / 2, b.Y + b.Height / 2, c.X + c.Width / 2, c.Y + c.Height / 2)
+                End Using
             End If
         Next
     End Sub

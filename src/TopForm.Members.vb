@@ -203,7 +203,7 @@ Partial Public Class TopForm
                 End If
             Next
             Dim Picture As New Bitmap(Math.Max(1, Canvas.Width), Math.Max(1, Canvas.Height))
-            Dim Background As Color = AppSettings.CanvasColor, PenWidth As Single = 6 * Canvas.CurrentZoomValue
+            Dim Background As Color = AppSettings.CanvasColor, PenWidth As Single = 6 * Canvas.CurrentZoomValue, Shadow As Integer = AppSettings.ThreeDShadowColor
             ThreeDButton.Checked = True
             Canvas.MovieState = "Play"
             Play3DViewMovieThread = New Thread(
@@ -212,7 +212,7 @@ Partial Public Class TopForm
                         Using Gb As Graphics = Graphics.FromImage(Picture)
                             Gb.Clear(Background)
                             For N As Integer = 0 To Stitches.Count - 1
-                                Dim Dark As Color = Color.FromArgb(Colors(N).R \ 5, Colors(N).G \ 5, Colors(N).B \ 5)
+                                Dim Dark As Color = Color.FromArgb(Colors(N).R * Shadow \ 100, Colors(N).G * Shadow \ 100, Colors(N).B * Shadow \ 100)
                                 Dim Blend As New ColorBlend(3) With {.Colors = {Dark, Colors(N), Dark}, .Positions = {0, 0.5F, 1}}
                                 For I As Integer = 0 To Stitches(N).Length - 2
                                     If Canvas.MovieState = "Stop" Then Exit Sub

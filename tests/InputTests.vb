@@ -51,6 +51,27 @@ Public Class InputTests
     End Sub
 
     <Fact>
+    Public Sub SpaceAfterLinePointsGoesOnAsACurveFromTheLastPoint()
+        Dim C = NewCanvas()
+        Key(Keys.L)
+        Click(C, 0, 0, 50, 0)
+        Key(Keys.Space)
+        Click(C, 60, -20, 90, -20, 100, 0)
+        Key(Keys.Enter)
+        Assert.Equal("EndPoint EndPoint ControlPoint ControlPoint EndPoint", String.Join(" ", C.MyGraphicObjects.Single.PointTypes))
+    End Sub
+
+    <Fact>
+    Public Sub Rotate90TurnsTheSelectionAboutTheClickedPoint()
+        Dim C = NewCanvas()
+        Dim G = Line(C, True, 0, 0, 50, 0, 100, 0)
+        C.DrawJustObjects(True)
+        MyTopForm.Rotate90Menu.PerformClick()
+        Click(C, 50, 0)
+        Assert.Equal("50,50 50,0 50,-50", Pts(G.PathPoints.Select(Function(P) New PointF(CSng(Math.Round(P.X)), CSng(Math.Round(P.Y))))))
+    End Sub
+
+    <Fact>
     Public Sub ColumnClicksAlternateInsideAndOutside()
         Dim C = NewCanvas()
         Key(Keys.L Or Keys.Shift)
