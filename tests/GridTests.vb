@@ -50,4 +50,37 @@ Public Class GridTests
         Assert.Equal(MyTypeOFeatherEdgeTypes, Choices("EdgeOffsetType"))
         Assert.Equal(64, Choices("Brother Color").Length)
     End Sub
+
+    Private Sub Edit(Doc As MyDocument, Label As String, Value As Object)
+        Dim R = Row(Doc, Label)
+        R.GetType().GetMethod("SetValue", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(R, {Value, Nothing})
+    End Sub
+
+    ' The files shipped beside the program, picked in the grid as the "..." pickers hand them on.
+    <Fact>
+    Public Sub ShippedLetteringAndPatternsStitch()
+        Dim Shipped = Path.GetDirectoryName(New Uri(GetType(GridTests).Assembly.CodeBase).LocalPath)
+        Dim C = NewCanvas()
+        Dim Letters = Line(C, False, 0, 0, 400, 0), Zigzag = Line(C, True, 0, 100, 400, 100)
+        Dim Doc = MyNewCurrentDocument
+        C.UpdatePropertyGrid()
+        Edit(Doc, "Type", "StitchPattern")
+        C.FileNameFromDialog = Path.Combine(Shipped, "StitchPatterns", "Zigzag.stipat")
+        Edit(Doc, "PatternFilename", C.FileNameFromDialog)
+        Zigzag.Selected = False : Letters.Selected = True
+        C.UpdatePropertyGrid()
+        Edit(Doc, "Type", "Lettering")
+        C.FileNameFromDialog = Path.Combine(Shipped, "Lettering", "Simple.ewlet")
+        Edit(Doc, "LetteringFilename", C.FileNameFromDialog)
+        Edit(Doc, "LetteringText", "ABC")
+        C.UpdateUndoBuffer()
+        Assert.Equal("A B C", String.Join(" ", Letters.ChildGraphic.Select(Function(L) L.LetterID)))
+        Assert.Equal(170, Letters.StichLinePoints.Max(Function(P) P.X), 0)
+        Assert.Equal(-100, Letters.StichLinePoints.Min(Function(P) P.Y), 0)
+        Assert.Equal({70.0F, 100.0F}, Zigzag.StichLinePoints.Select(Function(P) P.Y).Distinct().OrderBy(Function(Y) Y))
+        Dim Pattern(0, 0) As Boolean
+        Assert.True(MyTopForm.Open(Path.Combine(Shipped, "FillPatterns", "DefaultFillPattern.filpat"), Pattern))
+        Assert.Equal(30, Pattern.GetLength(1))
+        Assert.All(Enumerable.Range(0, 30), Sub(X) Assert.Equal(X, Enumerable.Range(0, 30).Single(Function(Y) Pattern(X, Y))))
+    End Sub
 End Class
