@@ -203,14 +203,11 @@ Partial Public Class CanvasControl
         Select Case CurrentMode
             Case "Creating"
                 If MyCurrentGraphObject Is Nothing Then Exit Sub
-                If StartUp.MyTopForm.CurveMenu.Checked Then
-                    AddPathPoint(MyCurrentGraphObject, Q, NextCurvePoint(CurrentBiezerPoint0, ColumnPoints0, Q))
-                    StartUp.MyTopForm.InstructionStatusBar.Text = If(CurrentBiezerPoint0 = 3, My.Resources.CurveCreateStep1, My.Resources.CurveCreateStep2)
-                Else
-                    ' A line point ends a segment: a curve goes on from it.
-                    CurrentBiezerPoint0 = 0
-                    AddPathPoint(MyCurrentGraphObject, Q, NextCurvePoint(CurrentBiezerPoint0, ColumnPoints0, Q))
-                End If
+                Dim Curve As Boolean = StartUp.MyTopForm.CurveMenu.Checked
+                ' A line point ends a segment: a curve goes on from it.
+                If Not Curve Then CurrentBiezerPoint0 = 0
+                AddPathPoint(MyCurrentGraphObject, Q, NextCurvePoint(CurrentBiezerPoint0, ColumnPoints0, Q))
+                If Curve Then StartUp.MyTopForm.InstructionStatusBar.Text = If(CurrentBiezerPoint0 = 3, My.Resources.CurveCreateStep1, My.Resources.CurveCreateStep2)
             Case "CreatingColumn"
                 AddColumnPoint(Q)
             Case "AddingSectionStartPath", "AddingJumpAnchorPoints"

@@ -137,24 +137,24 @@ Module Misc
     Public Sub HighlightWhichHandleOver(ByVal canvas As CanvasControl, ByVal g As GraphicOject, ByVal gfx As Graphics)
         If g.HandlePath Is Nothing Then Exit Sub
         Dim n As Integer = Math.Min(g.HandlePath.Count, g.PathPoints.Count)
-        For i As Integer = 0 To n - 1
-            If g.HandlePath(i).IsVisible(canvas.CurrentMousePoint) Then
-                g.OverThisHandle = i
-                gfx.FillPath(Brushes.Red, g.HandlePath(i))
-            Else
-                gfx.DrawPath(Pens.Blue, g.HandlePath(i))
-            End If
-            Dim b As RectangleF = g.HandlePath(i).GetBounds
-            If StartUp.MyTopForm.HandleIDsMenu.Checked Then gfx.DrawString(CStr(i), canvas.Font, Brushes.Black, b.Right, b.Bottom)
-            If StartUp.MyTopForm.ControlPointTangentsMenu.Checked AndAlso i < g.PointTypes.Count AndAlso g.PointTypes(i) = "ControlPoint" Then
-                Dim e As Integer = If(i > 0 AndAlso g.PointTypes(i - 1) <> "ControlPoint", i - 1, i + 1)
-                If e >= n Then Continue For
-                Dim c As RectangleF = g.HandlePath(e).GetBounds
-                Using TangentPen As New Pen(Color.Gray) With {.DashStyle = DashStyle.Dash}
+        Using TangentPen As New Pen(Color.Gray) With {.DashStyle = DashStyle.Dash}
+            For i As Integer = 0 To n - 1
+                If g.HandlePath(i).IsVisible(canvas.CurrentMousePoint) Then
+                    g.OverThisHandle = i
+                    gfx.FillPath(Brushes.Red, g.HandlePath(i))
+                Else
+                    gfx.DrawPath(Pens.Blue, g.HandlePath(i))
+                End If
+                Dim b As RectangleF = g.HandlePath(i).GetBounds
+                If StartUp.MyTopForm.HandleIDsMenu.Checked Then gfx.DrawString(CStr(i), canvas.Font, Brushes.Black, b.Right, b.Bottom)
+                If StartUp.MyTopForm.ControlPointTangentsMenu.Checked AndAlso i < g.PointTypes.Count AndAlso g.PointTypes(i) = "ControlPoint" Then
+                    Dim e As Integer = If(i > 0 AndAlso g.PointTypes(i - 1) <> "ControlPoint", i - 1, i + 1)
+                    If e >= n Then Continue For
+                    Dim c As RectangleF = g.HandlePath(e).GetBounds
                     gfx.DrawLine(TangentPen, b.X + b.Width / 2, b.Y + b.Height / 2, c.X + c.Width / 2, c.Y + c.Height / 2)
-                End Using
-            End If
-        Next
+                End If
+            Next
+        End Using
     End Sub
 
     ''' <summary>

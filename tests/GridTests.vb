@@ -27,8 +27,7 @@ Public Class GridTests
     Public Sub ChangingTheTypeInTheGridChangesOnlyTheSelectedGraphic()
         Dim Doc = NewDocument("Single", "Single")
         ' What Mono's grid runs when a value is typed or picked: it raises PropertyValueChanged.
-        Dim TypeRow = Row(Doc, "Type")
-        TypeRow.GetType().GetMethod("SetValue", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(TypeRow, {"Satin", Nothing})
+        Edit(Doc, "Type", "Satin")
         Assert.Equal("Satin", Doc.MyCanvasControl.MyGraphicObjects(0).TypeOfStichLine)
         Assert.Equal("Single", Doc.MyCanvasControl.MyGraphicObjects(1).TypeOfStichLine)
     End Sub
