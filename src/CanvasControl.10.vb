@@ -153,6 +153,7 @@ Namespace QuadaFen
 
                 Case "FillPattern"
                     Dim FloatRowValue As Single, ColOffset As Object
+                    If OutlinePen IsNot Nothing Then OutlinePen.Dispose()
                     OutlinePen = New Pen(Brushes.Yellow, 5 / 100)
                     Graphic.MainPathFlattened.Widen(OutlinePen)
                     Graphic.StichLinePoints.Clear()
@@ -838,6 +839,7 @@ Namespace QuadaFen
                 Dim satinDistance1 As Single = 0
                 Dim satinDistance2 As Single = 0
                 Dim SatinPointIndex As Integer, loopCounter As Integer
+                Dim ContinuePastStitchLimit As Boolean = False
                 Dim TempGraph2333 As System.Drawing.Graphics
                 Dim BitMap222 As Bitmap
 
@@ -901,10 +903,13 @@ Namespace QuadaFen
                         If Graphic.LinkObjectToFileName = True Then
 
                             LoadObjectFileStream2 = New IO.FileStream(Graphic.LinkObjectFileName, IO.FileMode.Open, IO.FileAccess.Read)
-                            Dim LoadMyGraphicObjects As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                            ListOfGraphicObjectsCast = CType(LoadMyGraphicObjects.Deserialize(LoadObjectFileStream2), List(Of GraphicOject))
-                            Graphic.ChildGraphic(0).ChildGraphic = CopyClasses.CopyClass(Of List(Of GraphicOject))(ListOfGraphicObjectsCast(0).ChildGraphic(0).ChildGraphic)
-                            LoadObjectFileStream2.Close()
+                            Try
+                                Dim LoadMyGraphicObjects As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                                ListOfGraphicObjectsCast = CType(LoadMyGraphicObjects.Deserialize(LoadObjectFileStream2), List(Of GraphicOject))
+                                Graphic.ChildGraphic(0).ChildGraphic = CopyClasses.CopyClass(Of List(Of GraphicOject))(ListOfGraphicObjectsCast(0).ChildGraphic(0).ChildGraphic)
+                            Finally
+                                LoadObjectFileStream2.Close()
+                            End Try
                         End If
 
                         Graphic.StichObjectPoints.Clear()
@@ -929,7 +934,7 @@ Namespace QuadaFen
                             If ChildgraphicObject1.TypeOfStichLine = "Cutwork" Then
                                 ScaleOnlyThisGraphic(ChildgraphicObject1, scalefactorX, scalefactorY)
                             Else
-                                If scalefactorX <> 1 Then ScaleOnlyThisGraphic(ChildgraphicObject1, scalefactorX, scalefactorY)
+                                If scalefactorX <> 1 Or scalefactorY <> 1 Then ScaleOnlyThisGraphic(ChildgraphicObject1, scalefactorX, scalefactorY)
                             End If
                         Next
 
@@ -1324,6 +1329,7 @@ Namespace QuadaFen
 
                         Case "Jump"
                             Graphic.StichLinePoints = CopyClasses.CopyClass(Graphic.PathPoints)
+                            Graphic.StitchLineInfo.Clear()
                             For CounterJump As Integer = 0 To Graphic.StichLinePoints.Count - 1
                                 Graphic.StitchLineInfo.Add(New StitchPointProperties(-1, 0, False, False, False, ReturnAppliqueType(Graphic.AppliqueStep), Graphic.ColorNumber))
                             Next
@@ -1331,6 +1337,7 @@ Namespace QuadaFen
 
                         Case "AsDrawnSingle", "AsDrawnDouble", "AsDrawnTriple", "AsDrawnQuad"
                             Graphic.StichLinePoints = CopyClasses.CopyClass(Graphic.PathPoints)
+                            Graphic.StitchLineInfo.Clear()
                             For CounterAsDrawn As Integer = 0 To Graphic.StichLinePoints.Count - 1
                                 Graphic.StitchLineInfo.Add(New StitchPointProperties(-1, 0, False, False, False, ReturnAppliqueType(Graphic.AppliqueStep), Graphic.ColorNumber))
                             Next
@@ -1555,9 +1562,10 @@ Namespace QuadaFen
                             Exit Sub
                     End Select
 
-                    If Graphic.StichLinePoints.Count > 100000 Then
+                    If Graphic.StichLinePoints.Count > 100000 And Not ContinuePastStitchLimit Then
                         Select Case MsgBox("Design is more than 100000 stitches, do you want to continue?", MsgBoxStyle.YesNo)
                             Case MsgBoxResult.Yes
+                                ContinuePastStitchLimit = True
                             Case MsgBoxResult.No
                                 Exit Do
                         End Select
