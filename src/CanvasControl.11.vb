@@ -138,8 +138,8 @@ Partial Public Class CanvasControl
         Dim PointArray As PointF() = MyPointArray.ToArray
         MyMatrix.Shear(ShearValueX, ShearValueY)
         MyMatrix.TransformPoints(PointArray)
-        MyMatrix.Translate(RotationPoint.X - LetteringWidth / 2, RotationPoint.Y + LetteringYOffset)
-        MyMatrix.TransformPoints(PointArray)
+        MyMatrix2.Translate(RotationPoint.X - LetteringWidth / 2, RotationPoint.Y + LetteringYOffset)
+        MyMatrix2.TransformPoints(PointArray)
         ' The rotation comes last and is about RotationPoint.
         MyMatrix3.RotateAt(RotationAngle, RotationPoint)
         MyMatrix3.TransformPoints(PointArray)
@@ -478,13 +478,13 @@ Partial Public Class CanvasControl
             ' segment; the final inside point is added only for closed shapes, below.
             For e As Integer = 0 To LineCount - 1
                 OutPoint = Nothing
-                OutPoint.X = X1 + Ratio1 * e / LineDistance1 * (X2 - X1)
-                OutPoint.Y = Y1 + Ratio1 * e / LineDistance1 * (Y2 - Y1)
+                OutPoint.X = X1 + e / CSng(LineCount) * (X2 - X1)
+                OutPoint.Y = Y1 + e / CSng(LineCount) * (Y2 - Y1)
                 Graphic.StichLinePoints.Add(OutPoint)
                 Graphic.StitchLineInfo.Add(New StitchPointProperties(-1, 0, False, False, False, ReturnAppliqueType(Graphic.AppliqueStep), Graphic.ColorNumber))
                 OutPoint = Nothing
-                OutPoint.X = Offset1X1 + Ratio2 * e / LineDistance2 * (Offset2X1 - Offset1X1)
-                OutPoint.Y = Offset1Y1 + Ratio2 * e / LineDistance2 * (Offset2Y1 - Offset1Y1)
+                OutPoint.X = Offset1X1 + e / CSng(LineCount) * (Offset2X1 - Offset1X1)
+                OutPoint.Y = Offset1Y1 + e / CSng(LineCount) * (Offset2Y1 - Offset1Y1)
                 Graphic.StichLinePoints.Add(OutPoint)
                 Graphic.StitchLineInfo.Add(New StitchPointProperties(-1, 0, False, False, False, ReturnAppliqueType(Graphic.AppliqueStep), Graphic.ColorNumber))
             Next
@@ -549,6 +549,8 @@ Partial Public Class CanvasControl
                 ' A figure whose longer side rounds to zero spacings gets no stitches; a zero
                 ' count would make the step infinite.
                 If LineCount = 0 Then
+                    StartlineToStopeLineDistance = StartlineToStopeLineDistance + LineDistance1
+                    StartlineToStopeLineDistanceOffset = StartlineToStopeLineDistanceOffset + LineDistance2
                 Else
                     Ratio1 = LineDistance1 / LineCount
                     Ratio2 = LineDistance2 / LineCount
