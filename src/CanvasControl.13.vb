@@ -84,6 +84,7 @@ Partial Public Class CanvasControl
                 ' MouseX and MouseY are added to the top form's Left and Top to get screen
                 ' coordinates. They must therefore be offsets from that form's outer corner, not
                 ' canvas-relative positions.
+                AddHandler MyRightClickMenu.Closed, AddressOf DisposeRightClickMenu
                 MyRightClickMenu.Show(New Point(StartUp.MyTopForm.Left + MouseX, StartUp.MyTopForm.Top + MouseY))
             Case "CreatingColumn"
                 If RightMousePanJustOccured = True Then Exit Select
@@ -136,6 +137,7 @@ Partial Public Class CanvasControl
                 AddHandler DeleteLastPointMenu.Click, AddressOf CreatingLineOrCurveColumnRightMouseClick
                 AddHandler EndDrawingMenu.Click, AddressOf CreatingLineOrCurveColumnRightMouseClick
                 AddHandler EndAndCreateAnotherMenu.Click, AddressOf CreatingLineOrCurveColumnRightMouseClick
+                AddHandler MyRightClickMenu.Closed, AddressOf DisposeRightClickMenu
 
 
                 MyRightClickMenu.Show(New Point(StartUp.MyTopForm.Left + MouseX, StartUp.MyTopForm.Top + MouseY))
@@ -265,12 +267,23 @@ Partial Public Class CanvasControl
                 End If
                 ' When a pan just happened and no satin point is selected, the menu is empty and
                 ' is not shown.
-                If ShowMenu = True Then MyRightClickMenu.Show(New Point(StartUp.MyTopForm.Left + MouseX, StartUp.MyTopForm.Top + MouseY))
+                If ShowMenu = True Then
+                    AddHandler MyRightClickMenu.Closed, AddressOf DisposeRightClickMenu
+                    MyRightClickMenu.Show(New Point(StartUp.MyTopForm.Left + MouseX, StartUp.MyTopForm.Top + MouseY))
+                Else
+                    MyRightClickMenu.Dispose()
+                End If
 
         End Select
         ' The flag is cleared on every exit path, including the no-op modes. A pan therefore
         ' suppresses only the one right-click that ends it.
         RightMousePanJustOccured = False
+    End Sub
+
+    Private Sub DisposeRightClickMenu(sender As Object, e As ToolStripDropDownClosedEventArgs)
+        Dim ClosedMenu As ContextMenuStrip = DirectCast(sender, ContextMenuStrip)
+        RemoveHandler ClosedMenu.Closed, AddressOf DisposeRightClickMenu
+        Me.BeginInvoke(New MethodInvoker(AddressOf ClosedMenu.Dispose))
     End Sub
 
 #End Region
