@@ -83,7 +83,7 @@ Partial Public Class CanvasControl
                     Case 0
                         'here is where the correctly selected points get marked and move on to the next
                         'stage of the function. If the wrong type of handle is selected then this stage is bypassed
-                        If g.ConstructionLine = False Then
+                        If MyGraphicObjects(TmpParentCurve).ConstructionLine = False Then
                             If CurrentMode = "AlignPointInX" Then StartUp.MyTopForm.InstructionStatusBar.Text = My.Resources.AlignPointInXStep2
                             If CurrentMode = "AlignPointInY" Then StartUp.MyTopForm.InstructionStatusBar.Text = My.Resources.AlignPointInYStep2
                             If CurrentMode = "AlignPointInXY" Then StartUp.MyTopForm.InstructionStatusBar.Text = My.Resources.AlignPointInXYStep2
@@ -196,13 +196,15 @@ Partial Public Class CanvasControl
 
         If MyIsSelectedHandle = True Then
 
-            ' The object check applies only when moving points. In other modes a flagged parent is
-            ' still added to the list.
+            ' The object check applies when moving or spacing points. In other modes a flagged parent
+            ' is still added to the list.
             If CurrentMode = "MoveSelectedPoints" Then
                 If CheckIfAnObject(TmpParentCurve) Then
                     StartUp.MyTopForm.SelectingItems()
                     Exit Sub
                 End If
+            ElseIf CurrentMode = "SpacePointsEquallyVertically" OrElse CurrentMode = "SpacePointsEquallyHorizontally" OrElse CurrentMode = "SpacePointsEquallyBoth" Then
+                If CheckIfAnObject(TmpParentCurve) Then Exit Sub
             End If
 
             Dim t As New MultiPointsClass
@@ -325,7 +327,7 @@ Partial Public Class CanvasControl
                 MultiStepIndex = 0
                 MultiStepGroupGUID = Nothing
                 MultiPointIndexes.Clear()
-                StartUp.MyTopForm.InstructionStatusBar.Text = My.Resources.SpacePointsEquallyVerticallyStep1
+                StartUp.MyTopForm.InstructionStatusBar.Text = My.Resources.SpacePointsEquallyHorizontallyStep1
             Case "SpacePointsEquallyBoth"
                 MultiStepIndex = 0
                 MultiStepGroupGUID = Nothing
