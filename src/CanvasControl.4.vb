@@ -127,11 +127,11 @@ Partial Public Class CanvasControl
                                 MultiStepChildCurve1 = ChildCurve
                                 MultiStepIsChild1 = IsChild
                                 MultiStepIndex = 1
-                                ' The group is taken from the selected object O, not from
-                                ' ProcessingCurve. It is kept until the next first click.
+                                ' The group is taken from the clicked curve ProcessingCurve.
+                                ' It is kept until the next first click.
                                 ' Guid.Empty makes the final step change only the first-picked
                                 ' curve.
-                                MultiStepGroupGUID = O.GroupGUID
+                                MultiStepGroupGUID = MyGraphicObjects(ProcessingCurve).GroupGUID
                                 IsDetected = True 'stops execution
                             Else
                                 MsgBox("Construction graphics are locked they cannot be mirrored.")
@@ -325,7 +325,7 @@ Partial Public Class CanvasControl
                                 MultiStepChildCurve1 = ChildCurve
                                 MultiStepIsChild1 = IsChild
                                 MultiStepIndex = 1
-                                MultiStepGroupGUID = O.GroupGUID
+                                MultiStepGroupGUID = MyGraphicObjects(ProcessingCurve).GroupGUID
                                 IsDetected = True
                             Else
                                 MsgBox("Construction graphics are locked they cannot be mirrored.")
@@ -385,13 +385,21 @@ Partial Public Class CanvasControl
                             For Each ChildObject As GraphicOject In MyGraphicObjects(MultiStepParentCurve1).ChildGraphic
                                 ChildObject.PathPoints = RotatePoints(ChildObject.PathPoints, New PointF(MultiStepIsChild2CenterX, MultiStepIsChild2CenterY), RotationAngle)
                             Next
-                            ' With a group, every member whose type is not "Object" is reflected
-                            ' about point 2's X and turned back by -RotationAngle.
+                            ' With a group, every member whose type is not "Object" is turned by
+                            ' RotationAngle unless already turned above, reflected about point
+                            ' 2's X and turned back by -RotationAngle.
                             If MultiStepGroupGUID <> Guid.Empty Then
                                 For MyGraphicObjectsIndex As Integer = 0 To MyGraphicObjects.Count - 1
                                     Dim CurrentGraphicObj As GraphicOject = MyGraphicObjects(MyGraphicObjectsIndex)
                                     If CurrentGraphicObj.TypeOfStichLine <> "Object" Then
                                         If CurrentGraphicObj.GroupGUID = MultiStepGroupGUID Then
+                                            If MyGraphicObjectsIndex <> MultiStepParentCurve1 Then
+                                                CurrentGraphicObj.PathPoints = RotatePoints(CurrentGraphicObj.PathPoints, New PointF(MultiStepIsChild2CenterX, MultiStepIsChild2CenterY), RotationAngle)
+                                                CurrentGraphicObj.JumpAnchorPoints = RotatePoints(CurrentGraphicObj.JumpAnchorPoints, New PointF(MultiStepIsChild2CenterX, MultiStepIsChild2CenterY), RotationAngle)
+                                                For Each ChildObject As GraphicOject In CurrentGraphicObj.ChildGraphic
+                                                    ChildObject.PathPoints = RotatePoints(ChildObject.PathPoints, New PointF(MultiStepIsChild2CenterX, MultiStepIsChild2CenterY), RotationAngle)
+                                                Next
+                                            End If
                                             For count As Integer = 0 To CurrentGraphicObj.PathPoints.Count - 1
                                                 Dim PreviousCurveX As Single = CurrentGraphicObj.PathPoints(count).X
                                                 Dim PreviousCurveY As Single = CurrentGraphicObj.PathPoints(count).Y
