@@ -28,8 +28,8 @@ Partial Public Class CanvasControl
             MyGraphic = MyGraphicObjects(CurveIndex)
             If MyGraphic.Selected = True Then
                 ' The hit test depends only on the cursor, not on MyGraphic, so this loop just
-                ' makes sure at least one graphic is selected. With no hit, the MultiStep*1 fields
-                ' keep their earlier values and the rotation below uses that earlier pivot.
+                ' makes sure at least one graphic is selected. With no hit, the sub returns below
+                ' without rotating anything.
                 If Misc.IsOverWhichCurveAndHandle(Me, ParentCurve, ChildCurve, HandleNumber, tempy) Then
                     MultiStepHandle1 = HandleNumber
                     MultiStepParentCurve1 = ParentCurve
@@ -43,6 +43,8 @@ Partial Public Class CanvasControl
             End If
         Next
 
+        If foundentity = False Then Exit Sub
+
         For CurveIndex = 0 To MyGraphicObjects.Count - 1
             MyGraphic = MyGraphicObjects(CurveIndex)
             If MyGraphic.Selected = True AndAlso MyGraphic.ConstructionLine = False Then
@@ -55,6 +57,7 @@ Partial Public Class CanvasControl
                         ' range, e.g. 10 - (-355) = 365, stored as 5.
                         MyGraphic.Angle = MyGraphic.Angle - StartUp.AppSettings.Defaults.RotationAngle
                         If MyGraphic.Angle >= 360 Then MyGraphic.Angle -= 360
+                        If MyGraphic.Angle < 0 Then MyGraphic.Angle += 360
                     End If
                     ' Path, jump anchors and every child turn about the same point by the same
                     ' angle, so holes and added parts stay in place inside their parent.
@@ -67,6 +70,7 @@ Partial Public Class CanvasControl
                     If MyGraphic.TypeOfStichLine = "Fill" Then
                         MyGraphic.Angle = MyGraphic.Angle - StartUp.AppSettings.Defaults.RotationAngle
                         If MyGraphic.Angle >= 360 Then MyGraphic.Angle -= 360
+                        If MyGraphic.Angle < 0 Then MyGraphic.Angle += 360
                     End If
                     MyGraphic.PathPoints = Misc.RotatePoints(MyGraphic.PathPoints, New PointF(MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).X, MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).Y), StartUp.AppSettings.Defaults.RotationAngle)
                     MyGraphic.JumpAnchorPoints = Misc.RotatePoints(MyGraphic.JumpAnchorPoints, New PointF(MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).X, MyGraphicObjects(MultiStepParentCurve1).PathPoints(MultiStepHandle1).Y), StartUp.AppSettings.Defaults.RotationAngle)
@@ -459,6 +463,8 @@ Partial Public Class CanvasControl
         Dim myNewChildGraphic As GraphicOject
         Dim TempGraphic As GraphicOject
 
+        If HoleCurve = CurveToAddHoldTo Then Exit Sub
+
         ' MultiStepGroupGUID ends with the group of the graphic being turned into a hole, which is
         ' removed below.
         MultiStepGroupGUID = MyGraphicObjects(HoleCurve).GroupGUID
@@ -528,6 +534,7 @@ Partial Public Class CanvasControl
                                     StartUp.MyTopForm.InstructionStatusBar.Text = My.Resources.AddGraphicStep1
                                     MultiStepParentCurve2 = ParentCurve
                                     MultiStepIndex = 0
+                                    If MultiStepParentCurve1 = MultiStepParentCurve2 Then Exit Sub
                                     ' The group is read before the removal below, while
                                     ' MultiStepParentCurve2 still names the picked graphic.
                                     MultiStepGroupGUID = MyGraphicObjects(MultiStepParentCurve2).GroupGUID  'Loads Group Identifier
