@@ -51,6 +51,10 @@ Public Sub AddEmboss()
                             If IsOverWhichCurveAndHandle(Me, CurveOver, p, hh, oref) Then
                                 If CheckIfAnObject(CurrGraphicObject) Then Exit Sub
                                 If Not MyGraphicObjects(CurveOver).ConstructionLine Then
+                                    If MultiStepParentCurve1 = CurveOver Then
+                                        MsgBox("This graphic cannot be its own emboss.")
+                                        Exit Sub
+                                    End If
                                     ' This removes CurveOver from MyGraphicObjects, so the list is
                                     ' one shorter from here on.
                                     AddEmbossToObject(MultiStepParentCurve1, CurveOver)
