@@ -49,7 +49,7 @@ Partial Public Class CanvasControl
                                 MultiStepParentCurve1 = i
                                 ' A click on a control point starts nothing: MultiStepIndex stays
                                 ' 0, but Exit Sub still ends the search.
-                                If TempObject.PointTypes(MultiStepHandle1) = "EndPoint" Then
+                                If TempObject.PointTypes(MultiStepHandle1) = "EndPoint" AndAlso MultiStepHandle1 > 0 Then
                                     MyTopForm.InstructionStatusBar.Text = "Click where the end point of the curve should be placed"
 
                                     Dim X1 As Single = TempObject.PathPoints(MultiStepHandle1).X
@@ -387,16 +387,16 @@ Partial Public Class CanvasControl
                                 ' Removal runs from the highest index down so the lower indices
                                 ' still name the same points. Example: types E, C, C, E with
                                 ' handle 3 removes 3, then 2, then 1, leaving E.
-                                TempObject.PathPoints.RemoveAt(MultiStepHandle1) : TempObject.PointTypes.RemoveAt(MultiStepHandle1)
-                                TempObject.PathPoints.RemoveAt(MultiStepHandle1 - 1) : TempObject.PointTypes.RemoveAt(MultiStepHandle1 - 1)
-                                TempObject.PathPoints.RemoveAt(MultiStepHandle1 - 2) : TempObject.PointTypes.RemoveAt(MultiStepHandle1 - 2)
+                                TempObject.PathPoints.RemoveAt(MultiStepHandle1) : TempObject.PointTypes.RemoveAt(MultiStepHandle1) : TempObject.NodeSnaps.RemoveAt(MultiStepHandle1)
+                                TempObject.PathPoints.RemoveAt(MultiStepHandle1 - 1) : TempObject.PointTypes.RemoveAt(MultiStepHandle1 - 1) : TempObject.NodeSnaps.RemoveAt(MultiStepHandle1 - 1)
+                                TempObject.PathPoints.RemoveAt(MultiStepHandle1 - 2) : TempObject.PointTypes.RemoveAt(MultiStepHandle1 - 2) : TempObject.NodeSnaps.RemoveAt(MultiStepHandle1 - 2)
                                 If TempObject.TypeOfStichLine = "Satin" And TempObject.SatinManual = True Then
                                     ' Each child outline gets the same removals at the same
                                     ' indices as the parent.
                                     For Each ChildGraphic As GraphicOject In TempObject.ChildGraphic
-                                        ChildGraphic.PathPoints.RemoveAt(MultiStepHandle1) : ChildGraphic.PointTypes.RemoveAt(MultiStepHandle1)
-                                        ChildGraphic.PathPoints.RemoveAt(MultiStepHandle1 - 1) : ChildGraphic.PointTypes.RemoveAt(MultiStepHandle1 - 1)
-                                        ChildGraphic.PathPoints.RemoveAt(MultiStepHandle1 - 2) : ChildGraphic.PointTypes.RemoveAt(MultiStepHandle1 - 2)
+                                        ChildGraphic.PathPoints.RemoveAt(MultiStepHandle1) : ChildGraphic.PointTypes.RemoveAt(MultiStepHandle1) : ChildGraphic.NodeSnaps.RemoveAt(MultiStepHandle1)
+                                        ChildGraphic.PathPoints.RemoveAt(MultiStepHandle1 - 1) : ChildGraphic.PointTypes.RemoveAt(MultiStepHandle1 - 1) : ChildGraphic.NodeSnaps.RemoveAt(MultiStepHandle1 - 1)
+                                        ChildGraphic.PathPoints.RemoveAt(MultiStepHandle1 - 2) : ChildGraphic.PointTypes.RemoveAt(MultiStepHandle1 - 2) : ChildGraphic.NodeSnaps.RemoveAt(MultiStepHandle1 - 2)
                                     Next
                                 End If
 
@@ -410,10 +410,10 @@ Partial Public Class CanvasControl
                                 End If
                                 UpdateUndoBuffer()
                             ElseIf TempObject.PointTypes(j) = "EndPoint" Then ' is an endpoint
-                                TempObject.PathPoints.RemoveAt(MultiStepHandle1) : TempObject.PointTypes.RemoveAt(MultiStepHandle1)
+                                TempObject.PathPoints.RemoveAt(MultiStepHandle1) : TempObject.PointTypes.RemoveAt(MultiStepHandle1) : TempObject.NodeSnaps.RemoveAt(MultiStepHandle1)
                                 If TempObject.TypeOfStichLine = "Satin" And TempObject.SatinManual = True Then
                                     For Each ChildGraphic As GraphicOject In TempObject.ChildGraphic
-                                        ChildGraphic.PathPoints.RemoveAt(MultiStepHandle1) : ChildGraphic.PointTypes.RemoveAt(MultiStepHandle1)
+                                        ChildGraphic.PathPoints.RemoveAt(MultiStepHandle1) : ChildGraphic.PointTypes.RemoveAt(MultiStepHandle1) : ChildGraphic.NodeSnaps.RemoveAt(MultiStepHandle1)
                                     Next
                                 End If
 
@@ -431,10 +431,10 @@ Partial Public Class CanvasControl
                             ' With two or fewer handles only single points are removed; the curve
                             ' case above is not checked here.
                             If TempObject.PointTypes(j) = "EndPoint" Then ' is an endpoint
-                                TempObject.PathPoints.RemoveAt(MultiStepHandle1) : TempObject.PointTypes.RemoveAt(MultiStepHandle1)
+                                TempObject.PathPoints.RemoveAt(MultiStepHandle1) : TempObject.PointTypes.RemoveAt(MultiStepHandle1) : TempObject.NodeSnaps.RemoveAt(MultiStepHandle1)
                                 If TempObject.TypeOfStichLine = "Satin" And TempObject.SatinManual = True Then
                                     For Each ChildGraphic As GraphicOject In TempObject.ChildGraphic
-                                        ChildGraphic.PathPoints.RemoveAt(MultiStepHandle1) : ChildGraphic.PointTypes.RemoveAt(MultiStepHandle1)
+                                        ChildGraphic.PathPoints.RemoveAt(MultiStepHandle1) : ChildGraphic.PointTypes.RemoveAt(MultiStepHandle1) : ChildGraphic.NodeSnaps.RemoveAt(MultiStepHandle1)
                                     Next
                                 End If
 
@@ -444,6 +444,7 @@ Partial Public Class CanvasControl
                                     MyGraphicObjects.RemoveAt(i)
                                     MyTopForm.InstructionStatusBar.Text = "No more points left, Graphic deleted"
                                 End If
+                                UpdateUndoBuffer()
                             Else
                                 MyTopForm.InstructionStatusBar.Text = "Control points cannot be deleted directly choose an endpoint."
                             End If
