@@ -63,6 +63,7 @@ Partial Public Class CanvasControl
                     tempPath.Transform(tempMatrix)
                     StichLinePen = New Drawing.Pen(Graphic.Color, 3)
                     thumbnailGraphics.DrawPath(StichLinePen, tempPath)
+                    thumbnailGraphics.Dispose()
                 End If
                 Return
             End If
@@ -98,7 +99,7 @@ Partial Public Class CanvasControl
                     ' and a tick count, separated by a colon.
                     TimesRedrawingGraphics = ""
 
-                    Dim StartTimerPath As Integer
+                    Dim StartTimerPath As Integer = GetTickCount()
 
                     ' The cached MainPath and handle paths are stored already multiplied by the
                     ' screen matrix of the moment they were built. They are only rebuilt while
@@ -436,6 +437,7 @@ Partial Public Class CanvasControl
                                         Catch ex As Exception
                                             'Just in case the first Stutch does not exist
                                         End Try
+                                        If Not IsNothing(StichLinePen) Then StichLinePen.Dispose()
                                         StichLinePen = New Drawing.Pen(getColorFromIndex(RGB), 1)
                                         'My stitches
                                         For a = 0 To Graphic.StichLinePoints.Count - 1
@@ -451,6 +453,7 @@ Partial Public Class CanvasControl
                                                     End If
                                                     Graphic.StichPath.Reset()
                                                     RGB = Graphic.StitchLineInfo.Item(a).ColorNumber
+                                                    StichLinePen.Dispose()
                                                     StichLinePen = New Drawing.Pen(getColorFromIndex(RGB), 1)
                                                 End If
                                             End If
@@ -591,6 +594,7 @@ Partial Public Class CanvasControl
                                         thumbnailGraphics.DrawPath(StichLinePen, tempPath)
                                         ChildGraphicID += 1
                                     Next
+                                    thumbnailGraphics.Dispose()
                                 End If
                             Else
                                 Dim tempPath As New Drawing2D.GraphicsPath
@@ -631,7 +635,7 @@ Partial Public Class CanvasControl
                                         tempPath.Transform(tempMatrix)
                                         StichLinePen = New Drawing.Pen(Graphic.Color, 3)
                                         thumbnailGraphics.DrawPath(StichLinePen, tempPath)
-
+                                        thumbnailGraphics.Dispose()
                                     End If
                                 End If
                             End If
@@ -683,6 +687,7 @@ Partial Public Class CanvasControl
                             thumbnailGraphics.SmoothingMode = Drawing2D.SmoothingMode.None
                             thumbnailGraphics.Clear(Me.BackColor)
                             thumbnailGraphics.DrawImage(Graphic.Image, CanvasStartX + Graphic.PathPoints(0).X * CurrentZoomValue, CanvasStartY + Graphic.PathPoints(0).Y * CurrentZoomValue, MyBoxWidth * Graphic.ImageScale, MyBoxHeight * Graphic.ImageScale)
+                            thumbnailGraphics.Dispose()
                         End If
                         TimesRedrawingGraphics += "Drw Image" & GetTickCount() - StartTimerPath & ":"
                     Else
