@@ -82,6 +82,8 @@ Partial Public Class CanvasControl
                             hbrush.InterpolationColors = BlendControlMultiColor
                             TargetPen = New Pen(hbrush, 6 * CurrentZoomValue)
                             Gb.DrawLine(TargetPen, Ptf1, Ptf2)
+                            TargetPen.Dispose()
+                            hbrush.Dispose()
                         Catch ex As Exception
                             ' A segment that fails to draw is skipped after a pause, and the loop
                             ' goes on with the next one.
@@ -91,6 +93,7 @@ Partial Public Class CanvasControl
                 Next
                 PlayingMovieNow = False
             End If
+            Gb.Dispose()
         Catch ex As Exception
 
         End Try
@@ -125,9 +128,10 @@ Partial Public Class CanvasControl
 
     Public Sub SetMaxEndOffset(ByRef MyGraphic As GraphicOject)
         Try
-            ' This seeds the maximum. An empty ChildGraphic or an empty point list throws, and the
+            ' This seeds the maximum and minimum. An empty ChildGraphic or an empty point list throws, and the
             ' catch leaves both offsets as they were.
             MyGraphic.TextEndOffset = CInt(MyGraphic.ChildGraphic(0).StichLinePoints(0).X)
+            MyGraphic.TextStartOffset = CInt(MyGraphic.ChildGraphic(0).StichLinePoints(0).X)
             For i = 0 To MyGraphic.ChildGraphic.Count - 1
                 Dim copyChar As GraphicOject = MyGraphic.ChildGraphic(i)
                 For j = 0 To copyChar.StichLinePoints.Count - 1
@@ -135,7 +139,9 @@ Partial Public Class CanvasControl
                         MyGraphic.TextEndOffset = copyChar.StichLinePoints(j).X
 
                     End If
-                    MyGraphic.TextStartOffset = copyChar.StichLinePoints(j).X
+                    If MyGraphic.TextStartOffset > copyChar.StichLinePoints(j).X Then
+                        MyGraphic.TextStartOffset = copyChar.StichLinePoints(j).X
+                    End If
 
                 Next
             Next
