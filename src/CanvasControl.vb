@@ -14,8 +14,8 @@ Partial Public Class CanvasControl
 
     Public Sub UpdatePropertyGrid()
 
-        ' Any exception ends the filling silently and skips the Refresh at the end, so the grid
-        ' keeps whatever items were added before it.
+        ' Any exception ends the filling, is reported to the user and skips the Refresh at the end,
+        ' so the grid keeps whatever items were added before it.
         Try
             StartUp.MyNewCurrentDocument.PropertyGrid1.ShowCustomProperties = True
 
@@ -71,7 +71,7 @@ Partial Public Class CanvasControl
                             .Item(.Item.Count - 1).Choices = New SettingsList.CustomChoices(TempStringArray, False)
                             ' TempStringArray has slots 0 to 64 and only 1 to 64 are filled, so
                             ' ColorNumber must lie in 1..64. A value of 0 gives Nothing, and
-                            ' anything outside 0..64 throws, which the outer Catch swallows,
+                            ' anything outside 0..64 throws, which the outer Catch reports,
                             ' leaving the grid half filled and not refreshed.
                             .Item(.Item.Count - 1).Value = TempStringArray(FoundGraphic.ColorNumber)
                         End If
@@ -464,6 +464,7 @@ Partial Public Class CanvasControl
             StartUp.MyNewCurrentDocument.PropertyGrid1.Refresh()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Property Grid", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
