@@ -47,6 +47,7 @@ Public Class ColorsForm
 
     Private Sub SetToDefaultButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetToDefaultButton2.Click
         StartTrackBar.Value = 20
+        AppSettings.ThreeDShadowColor = StartTrackBar.Value
         UpdateDialog()
     End Sub
 
