@@ -189,7 +189,7 @@ Module EXPOutputModule
                 StitchBlocks = CreateStitchBlocks(MyGraphicObjects, i, 1, 0)
                 ' The first hoop keeps the plain name, and the others get a suffix. For example,
                 ' "design.exp" for hoop 2 becomes "design H2.exp".
-                Dim s() As String = Split(filename, ".exp")
+                Dim s() As String = Split(filename, ".exp", -1, CompareMethod.Text)
 
                 If i = 0 Then
                     s(0) += ".exp"
@@ -210,7 +210,7 @@ Module EXPOutputModule
                 ' The colour file uses the same naming as the stitch file, with .inf in place of
                 ' .exp.
                 If (OutputUSBEXP) Then
-                    s = Split(filename, ".exp")
+                    s = Split(filename, ".exp", -1, CompareMethod.Text)
 
                     If i = 0 Then
                         s(0) += ".inf"

@@ -37,10 +37,10 @@ jump1:
 			'this hoop needs to be written to file if the design fits, so we have to create the JEF data
 			If z = True And JEFDesignFits(MyGraphicObjects, MyHoopCount, 0) Then
 				MyStichBlock = PesPECOutputModule.CreateStitchBlocks(MyGraphicObjects, MyHoopCount, 1, 0)
-				' Only the text before the first ".jef" is kept, and the match is case-sensitive.
+				' Only the text before the first ".jef" is kept, in any case.
 				' For example, "rose.jef" for hoop 2 becomes "rose H2.jef". A name without ".jef"
 				' keeps its full text and gets the extension appended.
-				Dim MyFile() As String = Split(filename, ".jef")
+				Dim MyFile() As String = Split(filename, ".jef", , CompareMethod.Text)
 				If MyHoopCount = 0 Then
 					MyFile(0) += ".jef"
 				Else

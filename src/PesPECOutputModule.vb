@@ -79,7 +79,7 @@ Module PesPECOutputModule
         For Hoop As Integer = 0 To MyGraphicObjects(0).MultiHoop.Count - 1
             Dim i As Integer = Hoop
             If Not MyGraphicObjects.Any(Function(g) g.MultiHoop(i).IsStitched) Then Continue For
-            Dim s As String = Split(filename, Extension)(0) & If(i = 0, "", " H" & i) & Extension
+            Dim s As String = Split(filename, Extension, , CompareMethod.Text)(0) & If(i = 0, "", " H" & i) & Extension
             Using file As IO.FileStream = IO.File.Create(s)
                 Writer(CreateStitchBlocks(MyGraphicObjects, i, 1, 0), file, filename)
             End Using
