@@ -111,12 +111,20 @@ Public Class EditPatternPointsDialog
 
     Private Sub UpdateButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UpdateButton.Click
 
+        Dim KeptCells As New System.Collections.Generic.List(Of System.Drawing.Point)
+
         For Each MyObject As GraphicOject In MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects
+
+            Dim OldPoints As New System.Collections.Generic.List(Of PointF)
+
+            For Each MyPoint As PointF In MyObject.StichObjectPoints
+                OldPoints.Add(MyPoint)
+            Next
 
             With MyObject
 
-                ' Every object is cleared before the grid is read, so the grid becomes the only
-                ' source of points.
+                ' Every object is cleared and then keeps, as their cells, only the points whose
+                ' cells are still black in the grid.
                 .StichObjectPoints.Clear()
                 .FillState = "Manual"
                 .StichesNeedUpdate = True
@@ -124,16 +132,27 @@ Public Class EditPatternPointsDialog
 
             End With
 
+            For Each MyPoint As PointF In OldPoints
+
+                Dim Cell As System.Drawing.Point = PointCell(MyPoint)
+
+                If Me.FillPointsDataGridView.Item(Cell.X, Cell.Y).Style.BackColor = System.Drawing.Color.Black Then
+                    MyObject.StichObjectPoints.Add(New PointF(Cell.X, Cell.Y))
+                    KeptCells.Add(Cell)
+                End If
+
+            Next
+
         Next
 
         For r As Integer = 0 To Me.FillPointsDataGridView.Rows.Count - 1
 
             For c As Integer = 0 To Me.FillPointsDataGridView.Columns.Count - 1
 
-                If Me.FillPointsDataGridView.Item(c, r).Style.BackColor = System.Drawing.Color.Black Then
+                If Me.FillPointsDataGridView.Item(c, r).Style.BackColor = System.Drawing.Color.Black AndAlso Not KeptCells.Contains(New System.Drawing.Point(c, r)) Then
 
-                    ' Black cells are all written to the first object only, though every object's
-                    ' points were shown. The column is X and the row is Y.
+                    ' Black cells not held by any object are written to the first object. The
+                    ' column is X and the row is Y.
                     MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(0).StichObjectPoints.Add(New PointF(CSng(c), CSng(r)))
 
                 End If
@@ -145,6 +164,14 @@ Public Class EditPatternPointsDialog
         MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
 
     End Sub
+
+    Private Function PointCell(ByVal MyPoint As PointF) As System.Drawing.Point
+
+        Dim CellX As Integer = Math.Min(Math.Max(CInt(MyPoint.X), 0), Me.FillPointsDataGridView.ColumnCount - 1)
+        Dim CellY As Integer = Math.Min(Math.Max(CInt(MyPoint.Y), 0), Me.FillPointsDataGridView.RowCount - 1)
+        Return New System.Drawing.Point(CellX, CellY)
+
+    End Function
 
     Private Sub EditPatternPointsDialog_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
