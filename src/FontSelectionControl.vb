@@ -48,7 +48,7 @@ Public Class FontSelectionControl
                 For MyIndex2 = 0 To MyFiles.Count - 1
                     If MyFiles(MyIndex2).Extension = ".ewlet" Then
 
-                        Dim MyImage As New Bitmap(1, 1)
+                        Dim MyImage As Bitmap
 
                         GetImage(MyFiles(MyIndex2).FullName, MyImage, GoodImageFound)
 
@@ -71,13 +71,13 @@ Public Class FontSelectionControl
                                 MyGraphicOject.ChildGraphic.Clear()
                                 Dim NewGraphics As New List(Of GraphicOject)
 
-                                Dim FileStream As New System.IO.FileStream(MyGraphicOject.LetteringFilename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                                Dim BinFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                                NewGraphics = BinFormatter.Deserialize(FileStream)
-                                For Each MyObject In NewGraphics
-                                    MyGraphicOject.ChildGraphic.Add(CopyClasses.CopyClass(MyObject))
-                                Next
-                                FileStream.Close()
+                                Using FileStream As New System.IO.FileStream(MyGraphicOject.LetteringFilename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                                    Dim BinFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                                    NewGraphics = BinFormatter.Deserialize(FileStream)
+                                    For Each MyObject In NewGraphics
+                                        MyGraphicOject.ChildGraphic.Add(CopyClasses.CopyClass(MyObject))
+                                    Next
+                                End Using
                                 MyGraphicOject.PathPoints.Add(New PointF(0, 0))
                                 MyGraphicOject.PointTypes.Add("EndPoint")
                                 MyGraphicOject.NodeSnaps.Add(New NodeSnapsClass)
@@ -125,7 +125,7 @@ Public Class FontSelectionControl
                 LoadedDialog = True
             End If
         Catch ex As Exception
-
+            Label1.Text = ""
         End Try
 
     End Sub
