@@ -186,11 +186,11 @@ Public Class LetteringSpacingForm
         For i = 0 To LettingSpacingDataGridView.RowCount - 1
             Dim ROW = i
             MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).LetterIsNotStitched(ROW) = Not LettingSpacingDataGridView.Item(0, ROW).EditedFormattedValue
-            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).TextSpacing(ROW) = Val(LettingSpacingDataGridView.Item(2, ROW).EditedFormattedValue)
-            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).TextYOffset(ROW) = Val(LettingSpacingDataGridView.Item(3, ROW).EditedFormattedValue)
-            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).TextSkewX(ROW) = Val(LettingSpacingDataGridView.Item(4, ROW).EditedFormattedValue)
-            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).TextSkewY(ROW) = Val(LettingSpacingDataGridView.Item(5, ROW).EditedFormattedValue)
-            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).TextRotation(ROW) = Val(LettingSpacingDataGridView.Item(6, ROW).EditedFormattedValue)
+            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).TextSpacing(ROW) = ParseCell(LettingSpacingDataGridView.Item(2, ROW).EditedFormattedValue)
+            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).TextYOffset(ROW) = ParseCell(LettingSpacingDataGridView.Item(3, ROW).EditedFormattedValue)
+            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).TextSkewX(ROW) = ParseCell(LettingSpacingDataGridView.Item(4, ROW).EditedFormattedValue)
+            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).TextSkewY(ROW) = ParseCell(LettingSpacingDataGridView.Item(5, ROW).EditedFormattedValue)
+            MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.CurrentEditingGraphic).TextRotation(ROW) = ParseCell(LettingSpacingDataGridView.Item(6, ROW).EditedFormattedValue)
         Next
         MyNewCurrentDocument.MyCanvasControl.UpdatePropertyGrid()
         ' The undo snapshot is taken after every row is written, so it holds the new values.
@@ -199,9 +199,16 @@ Public Class LetteringSpacingForm
         UpdateDialog()
     End Sub
 
+    Private Function ParseCell(ByVal Value As Object) As Double
+        Dim Result As Double
+        If Double.TryParse(Convert.ToString(Value), Result) Then Return Result
+        Return Val(Value)
+    End Function
+
 
     Private Sub NudgeRightButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NudgeRightButton.Click
         AppSettings.Defaults.TextSpaceIncrement = Val(SpacingIncrementTextBox.Text)
+        If CurrentRow >= LettingSpacingDataGridView.RowCount Then Exit Sub
         ' The increment is reread from the text box on each nudge and saved as the default. The
         ' same increment serves spacing, vertical offset and rotation.
         LettingSpacingDataGridView.Item(2, CurrentRow).Value = LettingSpacingDataGridView.Item(2, CurrentRow).EditedFormattedValue + AppSettings.Defaults.TextSpaceIncrement
