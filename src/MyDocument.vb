@@ -158,10 +158,10 @@ Public Class MyDocument
 
                         Case "PatternFilename"
                             MyGraphic.StitchPatternFilename = MyCanvasControl.FileNameFromDialog
-                            Dim fs As New FileStream(MyGraphic.StitchPatternFilename, FileMode.Open, FileAccess.Read)
-                            Dim bf As New BinaryFormatter
-                            MyGraphic.StichObjectPoints = bf.Deserialize(fs)
-                            fs.Close()
+                            Using fs As New FileStream(MyGraphic.StitchPatternFilename, FileMode.Open, FileAccess.Read)
+                                Dim bf As New BinaryFormatter
+                                MyGraphic.StichObjectPoints = bf.Deserialize(fs)
+                            End Using
 
 
                         Case "FillPatternIncX"
@@ -324,11 +324,16 @@ Public Class MyDocument
 
             MyCanvasControl.UpdateUndoBuffer()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            MyCanvasControl.UpdateUndoBuffer()
         End Try
 
     End Sub
     Public Sub UpdateStitchType(ByVal Graphic As GraphicOject, ByVal NewType As String)
+        If Graphic.PathPoints.Count <= 2 And NewType = "Fill" Then
+            MsgBox("Cannot create a fill with a two point graphic.")
+            Exit Sub
+        End If
         If Graphic.TypeOfStichLine = "Satin" And NewType <> "Satin" Then
             Dim UnderlayObject As GraphicOject = Nothing
             For Each MyObject As GraphicOject In Graphic.ChildGraphic
@@ -386,11 +391,6 @@ Public Class MyDocument
 
             Graphic.Filename = CommonApplicationDataFolderLocation & "\FillPatterns\" & "DefaultFillPattern.filpat"
         End If
-        If Graphic.PathPoints.Count <= 2 And NewType = "Fill" Then
-            MsgBox("Cannot create a fill with a two point graphic.")
-            Graphic.TypeOfStichLine = "Single"
-            Exit Sub
-        End If
 
         Graphic.TypeOfStichLine = NewType
 
@@ -408,12 +408,12 @@ Public Class MyDocument
     End Sub
 
     Public Sub UpdateLetteringFilename(ByVal Graphic As GraphicOject)
-        Dim fs As New FileStream(Graphic.LetteringFilename, FileMode.Open, FileAccess.Read)
         Dim bf As New BinaryFormatter
         Dim MyGraphicObjects As New List(Of GraphicOject)
 
-        Graphic.ChildGraphic.Clear()
-        MyGraphicObjects = bf.Deserialize(fs)
+        Using fs As New FileStream(Graphic.LetteringFilename, FileMode.Open, FileAccess.Read)
+            MyGraphicObjects = bf.Deserialize(fs)
+        End Using
         For Each MyObject As GraphicOject In MyGraphicObjects
             If MyObject.LetterID = " " Then
                 If MyObject.CanScaleLetters Then
@@ -441,10 +441,14 @@ Public Class MyDocument
             End If
         Next
 
+        Dim NewChildren As New List(Of GraphicOject)
         For Each MyObject As GraphicOject In MyGraphicObjects
-            Graphic.ChildGraphic.Add(CopyClass(MyObject))
+            NewChildren.Add(CopyClass(MyObject))
         Next
-        fs.Close()
+        Graphic.ChildGraphic.Clear()
+        For Each MyObject As GraphicOject In NewChildren
+            Graphic.ChildGraphic.Add(MyObject)
+        Next
     End Sub
 
     Public Sub AddLetterFile(ByVal graphic As GraphicOject, ByVal MyLetteringText As String)
@@ -520,7 +524,7 @@ Public Class MyDocument
 
             graphic.TextRotation.Add(MyRotation)
 
-            Dim MySkewX As Integer = 0
+            Dim MySkewX As Single = 0
             Dim NewlistSkewXCount As Integer
             For K = NewlistSkewXCount To SpacingList.Count - 1
                 If Strings.Mid(MyOriginalLetteringText, K + 1, 1) = Strings.Mid(graphic.LetteringText, I + 1, 1) Then
@@ -537,7 +541,7 @@ Public Class MyDocument
 
             graphic.TextSkewX.Add(MySkewX)
 
-            Dim MySkewY As Integer = 0
+            Dim MySkewY As Single = 0
             Dim NewlistSkewYCount As Integer
             For K = NewlistSkewYCount To SpacingList.Count - 1
                 If Strings.Mid(MyOriginalLetteringText, K + 1, 1) = Strings.Mid(graphic.LetteringText, I + 1, 1) Then
@@ -1072,9 +1076,11 @@ Public Class MyDocument
                     End If
 
                     MyNewCurrentDocument.MyCanvasControl.CreateNewGraphObject()
-                    Dim fs As New FileStream(fd.FileName, FileMode.Open, FileAccess.Read)
                     Dim bf As New BinaryFormatter
-                    Dim InputList As List(Of GraphicOject) = CType(bf.Deserialize(fs), List(Of GraphicOject))
+                    Dim InputList As List(Of GraphicOject)
+                    Using fs As New FileStream(fd.FileName, FileMode.Open, FileAccess.Read)
+                        InputList = CType(bf.Deserialize(fs), List(Of GraphicOject))
+                    End Using
 
 
                     If InputList(0).TypeOfStichLine = "Object" Then
@@ -1088,7 +1094,6 @@ Public Class MyDocument
                         MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Count - 1).PathNeedsUpdate = True
                         MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Count - 1).StichesNeedUpdate = True
                         MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
-                        fs.Close()
 
 
                     Else
@@ -1138,11 +1143,9 @@ Public Class MyDocument
                                 ListOfObjects.Add(CopyClass(MyGraphic))
 
 
-                                Dim fs As New FileStream(fd.FileName, FileMode.Create, FileAccess.Write)
-
-
-                                bf.Serialize(fs, ListOfObjects)
-                                fs.Close()
+                                Using fs As New FileStream(fd.FileName, FileMode.Create, FileAccess.Write)
+                                    bf.Serialize(fs, ListOfObjects)
+                                End Using
 
                                 MyGraphic.LinkObjectFileName = fd.FileName
                                 MyGraphic.LinkObjectToFileName = True
@@ -1157,7 +1160,7 @@ Public Class MyDocument
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
