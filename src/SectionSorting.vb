@@ -115,9 +115,9 @@ Public Class SectionSorting
         Next
 
         ' An out of range saved scroll position falls back to the first row.
-        If Graphic.CurrentTopOfGridItem > SectionsDataGridView.RowCount Then Graphic.CurrentTopOfGridItem = 0
+        If Graphic.CurrentTopOfGridItem >= SectionsDataGridView.RowCount Then Graphic.CurrentTopOfGridItem = 0
         If Graphic.CurrentTopOfGridItem < 0 Then Graphic.CurrentTopOfGridItem = 0
-        SectionsDataGridView.FirstDisplayedScrollingRowIndex = Graphic.CurrentTopOfGridItem
+        If SectionsDataGridView.RowCount > 0 Then SectionsDataGridView.FirstDisplayedScrollingRowIndex = Graphic.CurrentTopOfGridItem
 
         CyanIndicatedCells()
 
@@ -417,9 +417,10 @@ Public Class SectionSorting
                     Graphic3.NodeSnaps.Clear()
                 End If
                 Graphic.SectionOrdering(ABC).IsStartStopReversed = False
-                ' SortLists is indexed by section ID, so after the copy back position i holds
-                ' section i. For example, an order of 2,0,1 becomes 0,1,2.
-                SortLists(Graphic.SectionOrdering(ABC).SectionID) = CopyClasses.CopyClass(Graphic.SectionOrdering(ABC))
+                ' Each entry keeps its place and flags and its SectionID is set to its position, so
+                ' after the copy back position i holds section i. For example, an order of 2,0,1 becomes 0,1,2.
+                SortLists(ABC) = CopyClasses.CopyClass(Graphic.SectionOrdering(ABC))
+                SortLists(ABC).SectionID = ABC
             Next
 
             For ABC = 0 To Graphic.SectionOrdering.Count - 1
@@ -458,7 +459,7 @@ Public Class SectionSorting
 
     ''' <summary>
     ''' Moves the row at CurrentRowIndex by Increment in the grid only. Graphic is not changed until
-    ''' UpdateGraphicObject writes the grid back. Columns 0 to 3 are shifted, taken as a snapshot
+    ''' UpdateGraphicObject writes the grid back. Columns 0 to 4 are shifted, taken as a snapshot
     ''' first so every column moves together.
     ''' </summary>
     Public Sub MoveSectionsUpDown(ByVal Increment As Integer)
@@ -466,11 +467,13 @@ Public Class SectionSorting
         Dim SectionIDList As New List(Of String)
         Dim IsBackwardsList As New List(Of String)
         Dim StartPathDeleteList As New List(Of String)
+        Dim StartEndList As New List(Of String)
 
         Dim ShowSectionItem As String
         Dim SectionIDItem As String
         Dim IsBackwardsItem As String
         Dim StartPathDeleteItem As String
+        Dim StartEndItem As String
 
         ' A negative row index is treated as the first row.
         If CurrentRowIndex < 1 Then CurrentRowIndex = 0
@@ -482,6 +485,7 @@ Public Class SectionSorting
                 SectionIDList.Add(SectionsDataGridView(1, Index).Value)
                 IsBackwardsList.Add(SectionsDataGridView(2, Index).Value)
                 StartPathDeleteList.Add(SectionsDataGridView(3, Index).Value)
+                StartEndList.Add(SectionsDataGridView(4, Index).Value)
 
             Next Index
 
@@ -489,6 +493,7 @@ Public Class SectionSorting
             SectionIDItem = SectionIDList.Item(CurrentRowIndex)
             IsBackwardsItem = IsBackwardsList.Item(CurrentRowIndex)
             StartPathDeleteItem = StartPathDeleteList.Item(CurrentRowIndex)
+            StartEndItem = StartEndList.Item(CurrentRowIndex)
 
             ShowSectionList.RemoveAt(CurrentRowIndex)
             ' Moving past either end makes Insert throw before the grid is written. The empty
@@ -504,12 +509,16 @@ Public Class SectionSorting
             StartPathDeleteList.RemoveAt(CurrentRowIndex)
             StartPathDeleteList.Insert(CurrentRowIndex + Increment, StartPathDeleteItem)
 
+            StartEndList.RemoveAt(CurrentRowIndex)
+            StartEndList.Insert(CurrentRowIndex + Increment, StartEndItem)
+
             For Index = 0 To SectionsDataGridView.RowCount - 1
                 SectionsDataGridView(0, Index).Value = ShowSectionList(Index)
                 SectionsDataGridView(1, Index).Value = SectionIDList(Index)
                 SectionsDataGridView(1, Index).Style.BackColor = Color.White
                 SectionsDataGridView(2, Index).Value = IsBackwardsList(Index)
                 SectionsDataGridView(3, Index).Value = StartPathDeleteList(Index)
+                SectionsDataGridView(4, Index).Value = StartEndList(Index)
             Next Index
 
             SectionsDataGridView.ClearSelection()
