@@ -41,7 +41,6 @@ Public Class StitchPatternControl
             If ItemCount <> AppSettings.StitchPatternImageName.Count Or NeedToUpdateFromFiles = True Or LoadedDialog = False Then
                 For FileCount = 0 To MyFiles.Count - 1
                     If MyFiles(FileCount).Extension = ".stipat" Then
-                        MyImage = New Bitmap(1, 1)
                         GetImage(MyFiles(FileCount).FullName, MyImage, FoundAt)
                         Label1.Text = "Rebuilding " & CStr(ImageCount + 1) & " of " & CStr(ItemCount) & " please wait."
                         GC.Collect()
@@ -59,13 +58,17 @@ Public Class StitchPatternControl
 
                             Dim FS As System.IO.FileStream
                             FS = New System.IO.FileStream(FileGraphic.StitchPatternFilename, IO.FileMode.Open, IO.FileAccess.Read)
-
-                            Dim MyNewBinaryFormatter15 As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                            FileGraphic.StichObjectPoints = CType(MyNewBinaryFormatter15.Deserialize(FS), List(Of PointF))
-                            FS.Close()
+                            Try
+                                Dim MyNewBinaryFormatter15 As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                                FileGraphic.StichObjectPoints = CType(MyNewBinaryFormatter15.Deserialize(FS), List(Of PointF))
+                            Finally
+                                FS.Close()
+                            End Try
 
                             'make sure it was saved with the First point at point to at position 0,0 rotated right.
-                            If FileGraphic.StichObjectPoints.Item(0).X < FileGraphic.StichObjectPoints.Item(FileGraphic.StichObjectPoints.Count - 1).X Then
+                            If FileGraphic.StichObjectPoints.Count = 0 Then
+                                NeedToUpdate = False
+                            ElseIf FileGraphic.StichObjectPoints.Item(0).X < FileGraphic.StichObjectPoints.Item(FileGraphic.StichObjectPoints.Count - 1).X Then
                                 'get the size of the StitchPatternGraphic
                                 Dim MyPath As New Drawing2D.GraphicsPath
 
@@ -157,17 +160,21 @@ Public Class StitchPatternControl
         Try
             Dim Count As Integer
             Dim MyGraphic As GraphicOject
+            Dim SelectedCount As Integer = -1
             For Count = 0 To StartUp.MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Count - 1
                 MyGraphic = StartUp.MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Item(Count)
                 If MyGraphic.Selected = True Then
+                    SelectedCount = Count
                     MyGraphic.StitchPatternFilename = Filename
                     StartUp.MyNewCurrentDocument.UpdateStitchType(MyGraphic, "StitchPattern")
                     Dim FS As System.IO.FileStream
                     FS = New System.IO.FileStream(MyGraphic.StitchPatternFilename, IO.FileMode.Open, IO.FileAccess.Read)
-
-                    Dim MyNewBinaryFormatter15 As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                    MyGraphic.StichObjectPoints = CType(MyNewBinaryFormatter15.Deserialize(FS), List(Of PointF))
-                    FS.Close()
+                    Try
+                        Dim MyNewBinaryFormatter15 As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                        MyGraphic.StichObjectPoints = CType(MyNewBinaryFormatter15.Deserialize(FS), List(Of PointF))
+                    Finally
+                        FS.Close()
+                    End Try
                     If MyGraphic.StichObjectPoints.Count = 0 Then Exit Sub
 
                     MyGraphic.PathNeedsUpdate = True
@@ -181,14 +188,17 @@ Public Class StitchPatternControl
                 System.Threading.Thread.Sleep(500)
             End While
 
-            MyGraphic = StartUp.MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Item(Count)
-            MyGraphic.Selected = True
+            If SelectedCount >= 0 Then
+                MyGraphic = StartUp.MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Item(SelectedCount)
+                MyGraphic.Selected = True
+            End If
         Catch ex As Exception
         End Try
 
     End Sub
 
     Private Sub CustomFileThumbnailGrid_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles CustomFileThumbnailGrid.CellContentClick
+        If e.RowIndex < 0 Then Exit Sub
         FileNameTextBox = AppSettings.StitchPatternImageName(e.RowIndex)
         UpdateDesign(FileNameTextBox)
         Me.Invalidate()
