@@ -35,8 +35,8 @@ Public Class TextForm
         Dim StartPoint As Integer
         Dim ColorNumber As Integer
 
-        ' Any exception ends the loop silently. The mode reset, the origin move and Close below
-        ' still run.
+        ' Any exception ends the loop and is shown to the user. The mode reset, the origin move
+        ' and Close below still run.
         Try
 
 
@@ -178,6 +178,9 @@ Public Class TextForm
             MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject = Nothing
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
+            MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject = Nothing
         End Try
         MyNewCurrentDocument.MyCanvasControl.CurrentMode = "Selecting"
         MyTopForm.DeselectToolBoxes()
@@ -287,7 +290,9 @@ Public Class TextForm
             Next
             MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+            MyNewCurrentDocument.MyCanvasControl.UpdateUndoBuffer()
+            MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject = Nothing
         End Try
     End Sub
     ''' <summary>
@@ -402,8 +407,8 @@ Public Class TextForm
     Private Sub TextForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         AppSettings.Defaults.FontText = TextBox.Text
         AppSettings.Defaults.MyFont = TextBox.Font
-        AppSettings.Defaults.FontScale = ScaleTextBox.Text
-        AppSettings.Defaults.FontResolution = ResolutionTextBox.Text
+        AppSettings.Defaults.FontScale = Val(ScaleTextBox.Text)
+        AppSettings.Defaults.FontResolution = Val(ResolutionTextBox.Text)
     End Sub
 
     Private Sub GetButton_Click(sender As Object, e As EventArgs) Handles GetButton.Click
