@@ -76,22 +76,22 @@ Partial Public Class TopForm
             CreateNewDocument()
             'Open file
             If InStr(FileName, ".stipat") Then
-                Dim FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-                Dim MyBinaryFormatter As New BinaryFormatter
-                MyNewCurrentDocument.MyCanvasControl.CreateNewGraphObject()
-                MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Add(MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject)
-                MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.PathPoints = MyBinaryFormatter.Deserialize(FileStreamer)
-                For i As Integer = 0 To MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.PathPoints.Count - 1
-                    MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.PointTypes.Add("EndPoint")
-                    MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.NodeSnaps.Add(New NodeSnapsClass)
-                Next
-                MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.TypeOfStichLine = "AsDrawnSingle"
-                FileStreamer.Close()
+                Using FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                    Dim MyBinaryFormatter As New BinaryFormatter
+                    MyNewCurrentDocument.MyCanvasControl.CreateNewGraphObject()
+                    MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Add(MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject)
+                    MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.PathPoints = MyBinaryFormatter.Deserialize(FileStreamer)
+                    For i As Integer = 0 To MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.PathPoints.Count - 1
+                        MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.PointTypes.Add("EndPoint")
+                        MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.NodeSnaps.Add(New NodeSnapsClass)
+                    Next
+                    MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.TypeOfStichLine = "AsDrawnSingle"
+                End Using
             Else
-                Dim FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-                Dim MyBinaryFormatter As New BinaryFormatter
-                MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects = MyBinaryFormatter.Deserialize(FileStreamer)
-                FileStreamer.Close()
+                Using FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                    Dim MyBinaryFormatter As New BinaryFormatter
+                    MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects = MyBinaryFormatter.Deserialize(FileStreamer)
+                End Using
                 'initialize not serializable lists
                 For Each Graphic In MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects
                     Graphic.InitializeNonSerialiableComponents()
@@ -168,7 +168,7 @@ Partial Public Class TopForm
         End If
 
         If Graphic.PathPoints.Count <> Graphic.NodeSnaps.Count Then
-            For i = 0 To Graphic.PathPoints.Count - 1
+            For i = Graphic.NodeSnaps.Count To Graphic.PathPoints.Count - 1
                 Graphic.NodeSnaps.Add(New NodeSnapsClass)
             Next
         End If
@@ -177,7 +177,7 @@ Partial Public Class TopForm
             Graphic.TextSpacing = New List(Of Integer)
         End If
         If Graphic.TextSpacing.Count <> Graphic.LetteringText.Count Then
-            For i = 0 To Graphic.LetteringText.Count - 1
+            For i = Graphic.TextSpacing.Count To Graphic.LetteringText.Count - 1
                 Graphic.TextSpacing.Add(Graphic.TextSpacingValue)
             Next
         End If
@@ -185,7 +185,7 @@ Partial Public Class TopForm
             Graphic.TextYOffset = New List(Of Integer)
         End If
         If Graphic.TextYOffset.Count <> Graphic.LetteringText.Count Then
-            For i = 0 To Graphic.LetteringText.Count - 1
+            For i = Graphic.TextYOffset.Count To Graphic.LetteringText.Count - 1
                 Graphic.TextYOffset.Add(0)
             Next
         End If
@@ -193,7 +193,7 @@ Partial Public Class TopForm
             Graphic.TextRotation = New List(Of Integer)
         End If
         If Graphic.TextRotation.Count <> Graphic.LetteringText.Count Then
-            For i = 0 To Graphic.LetteringText.Count - 1
+            For i = Graphic.TextRotation.Count To Graphic.LetteringText.Count - 1
                 Graphic.TextRotation.Add(0)
             Next
         End If
@@ -201,7 +201,7 @@ Partial Public Class TopForm
             Graphic.TextSkewX = New List(Of Single)
         End If
         If Graphic.TextSkewX.Count <> Graphic.LetteringText.Count Then
-            For i = 0 To Graphic.LetteringText.Count - 1
+            For i = Graphic.TextSkewX.Count To Graphic.LetteringText.Count - 1
                 Graphic.TextSkewX.Add(0)
             Next
         End If
@@ -209,7 +209,7 @@ Partial Public Class TopForm
             Graphic.TextSkewY = New List(Of Single)
         End If
         If Graphic.TextSkewY.Count <> Graphic.LetteringText.Count Then
-            For i = 0 To Graphic.LetteringText.Count - 1
+            For i = Graphic.TextSkewY.Count To Graphic.LetteringText.Count - 1
                 Graphic.TextSkewY.Add(0)
             Next
         End If
@@ -220,10 +220,11 @@ Partial Public Class TopForm
         If FileName = "" = False Then
             Try
                 'Open file
-                Dim FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-                Dim MyBinaryFormatter As New BinaryFormatter
-                Dim MyGraphicObjects As List(Of GraphicOject) = MyBinaryFormatter.Deserialize(FileStreamer)
-                FileStreamer.Close()
+                Dim MyGraphicObjects As List(Of GraphicOject) = Nothing
+                Using FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                    Dim MyBinaryFormatter As New BinaryFormatter
+                    MyGraphicObjects = MyBinaryFormatter.Deserialize(FileStreamer)
+                End Using
                 Dim SineCurve As GraphicOject = MyGraphicObjects(0)
                 ReDim FillPattern(SineCurve.ProgWidth - 1, SineCurve.ProgHeight - 1)
                 For GraphicCounter = 0 To MyGraphicObjects.Count - 1
@@ -245,10 +246,11 @@ Partial Public Class TopForm
         If FileName = "" = False Then
             Try
                 'Open file
-                Dim FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-                Dim MyBinaryFormatter As New BinaryFormatter
-                Dim MyGraphicObjects As List(Of GraphicOject) = MyBinaryFormatter.Deserialize(FileStreamer)
-                FileStreamer.Close()
+                Dim MyGraphicObjects As List(Of GraphicOject) = Nothing
+                Using FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
+                    Dim MyBinaryFormatter As New BinaryFormatter
+                    MyGraphicObjects = MyBinaryFormatter.Deserialize(FileStreamer)
+                End Using
                 FillGradient = CopyClass(MyGraphicObjects(0))
                 FillGradient.InitializeNonSerialiableComponents()
                 Open = True
@@ -329,23 +331,23 @@ Partial Public Class TopForm
         Try
             If InStr(FileName, ".stipat") Then
                 Dim MyBinaryFormatter As New BinaryFormatter
-                Dim FileStreamer As New FileStream(FileName, FileMode.Create, FileAccess.Write)
-                MyBinaryFormatter.Serialize(FileStreamer, MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(0).PathPoints)
-                FileStreamer.Close()
+                Using FileStreamer As New FileStream(FileName, FileMode.Create, FileAccess.Write)
+                    MyBinaryFormatter.Serialize(FileStreamer, MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(0).PathPoints)
+                End Using
                 MyNewCurrentDocument.Text = FileName
                 MyNewCurrentDocument.DocumentStatus = "Saved"
                 Save = True
             Else
                 Dim MyBinaryFormatter As New BinaryFormatter
-                Dim FileStreamer As New FileStream(FileName, FileMode.Create, FileAccess.Write)
-                MyBinaryFormatter.Serialize(FileStreamer, MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects)
-                FileStreamer.Close()
+                Using FileStreamer As New FileStream(FileName, FileMode.Create, FileAccess.Write)
+                    MyBinaryFormatter.Serialize(FileStreamer, MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects)
+                End Using
                 MyNewCurrentDocument.Text = FileName
                 MyNewCurrentDocument.DocumentStatus = "Saved"
                 Save = True
             End If
         Catch ex As Exception
-
+            MessageBox.Show("Exception:" & ex.ToString, "Save error:")
         End Try
     End Function
     ''' <summary>Exit program</summary>
