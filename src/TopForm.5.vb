@@ -39,6 +39,7 @@ Partial Public Class TopForm
         End Try
     End Sub
     Public Sub Paste(PasteOffsetX As Single, PasteOffsetY As Single)
+        Dim PastedObjects As New List(Of GraphicOject)
         Try
 
             'create new GUIDs and translate all the points...
@@ -67,24 +68,19 @@ Partial Public Class TopForm
             ' An empty clipboard adds nothing.
             If MyCutCopyPasteGraphic.Count > 0 Then
                 For Each ItemAdded As GraphicOject In MyCutCopyPasteGraphic
-                    Try
-
-                        ' Adds a new copy rather than the clipboard item itself, so the clipboard
-                        ' is left unchanged and repeated pastes give independent objects.
-                        MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Add(CopyClass(ItemAdded))
-                        ' These components are rebuilt on the copy and on two levels of children.
-                        ' A failure here is swallowed, but the added item is still translated and
-                        ' kept.
-                        MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.InitializeNonSerialiableComponents()
-                        For Each ChildGraphicItem In MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.ChildGraphic
-                            ChildGraphicItem.InitializeNonSerialiableComponents()
-                            For Each ChildSubGraphicItem In ChildGraphicItem.ChildGraphic
-                                ChildSubGraphicItem.InitializeNonSerialiableComponents()
-                            Next
+                    ' Adds a new copy rather than the clipboard item itself, so the clipboard
+                    ' is left unchanged and repeated pastes give independent objects.
+                    MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Add(CopyClass(ItemAdded))
+                    PastedObjects.Add(MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last)
+                    ' These components are rebuilt on the copy and on two levels of children.
+                    ' A failure here ends the paste and removes the items added so far.
+                    MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.InitializeNonSerialiableComponents()
+                    For Each ChildGraphicItem In MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.ChildGraphic
+                        ChildGraphicItem.InitializeNonSerialiableComponents()
+                        For Each ChildSubGraphicItem In ChildGraphicItem.ChildGraphic
+                            ChildSubGraphicItem.InitializeNonSerialiableComponents()
                         Next
-                    Catch ex As Exception
-
-                    End Try
+                    Next
                     MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.PathPoints = TranslatePoints(CType(MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.PathPoints.ToArray.Clone, PointF()), PasteOffsetX, PasteOffsetY)
                     MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.JumpAnchorPoints = TranslatePoints(CType(MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.JumpAnchorPoints.ToArray.Clone, PointF()), PasteOffsetX, PasteOffsetY)
                     For Each GraphicObj In MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.ChildGraphic
@@ -127,7 +123,10 @@ Partial Public Class TopForm
                 Next
             End If
         Catch ex As Exception
-
+            For Each PastedObject In PastedObjects
+                MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Remove(PastedObject)
+            Next
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Public Sub PasteStitches(PasteOffsetX As Single, PasteOffsetY As Single)
@@ -142,6 +141,7 @@ Partial Public Class TopForm
             Dim MyMatrix As New Matrix
             MyMatrix.Translate(PasteOffsetX, PasteOffsetY)
             MyMatrix.TransformPoints(OutPoints)
+            MyMatrix.Dispose()
             MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.PathPoints = CopyClass(OutPoints.ToList)
             ' Adds one point type and one snap entry per path point, so these lists match
             ' PathPoints in length.
