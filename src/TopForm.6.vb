@@ -321,7 +321,7 @@ Partial Public Class TopForm
                 StartUp.MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(StichCount).PathNeedsUpdate = True
             Next
             StartUp.MyNewCurrentDocument.MyCanvasControl.DrawJustObjects(True)
-            MyCurrentStichObject.Clear()
+            If MyCurrentStichObject Is Nothing Then MyCurrentStichObject = New List(Of PointF)() Else MyCurrentStichObject.Clear()
             For StichCount = 0 To StartUp.MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Count - 1 Step 1
                 If StartUp.MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(StichCount).Selected Then
                     ' Each source object is deselected as it is copied, so nothing that was copied
@@ -418,21 +418,22 @@ Partial Public Class TopForm
                     ' An unreadable file throws here, outside the inner Try, so the mode and
                     ' status text below are left unset. A failure in the re-encode below instead
                     ' leaves the object without an image but still switches to Image mode.
-                    Dim checkimage = New Bitmap(tempOpenFileDialog.FileName)
-                    Try
-                        ' Re-encoding to PNG in memory keeps the stored image separate from the
-                        ' file on disk. The stream is not disposed because a Bitmap built from a
-                        ' stream needs that stream for as long as the Bitmap lives.
-                        Dim newStream = New IO.MemoryStream()
-                        newStream.SetLength(0)
-                        checkimage.Save(newStream, Imaging.ImageFormat.Png)
-                        ' Rewind to the start of the stream, or the new Bitmap would begin reading
-                        ' at the end of the PNG data just written and fail.
-                        newStream.Seek(0, 0)
-                        StartUp.MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject.Image = New Bitmap(newStream)
-                        StartUp.MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject.ShowImage = True
-                    Catch ex As Exception
-                    End Try
+                    Using checkimage = New Bitmap(tempOpenFileDialog.FileName)
+                        Try
+                            ' Re-encoding to PNG in memory keeps the stored image separate from the
+                            ' file on disk. The stream is not disposed because a Bitmap built from a
+                            ' stream needs that stream for as long as the Bitmap lives.
+                            Dim newStream = New IO.MemoryStream()
+                            newStream.SetLength(0)
+                            checkimage.Save(newStream, Imaging.ImageFormat.Png)
+                            ' Rewind to the start of the stream, or the new Bitmap would begin reading
+                            ' at the end of the PNG data just written and fail.
+                            newStream.Seek(0, 0)
+                            StartUp.MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject.Image = New Bitmap(newStream)
+                            StartUp.MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject.ShowImage = True
+                        Catch ex As Exception
+                        End Try
+                    End Using
                 End If
                 ' Reached whenever the dialog returns OK, even when the file name is empty.
                 StartUp.MyTopForm.InstructionStatusBar.Text = My.Resources.Resources.ImageStep1
