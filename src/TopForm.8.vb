@@ -56,6 +56,7 @@ Partial Public Class TopForm
             End If
 
         Catch ex As Exception
+            MsgBox("The EXP file could not be written. " + ex.Message)
         End Try
 
     End Sub
@@ -101,6 +102,7 @@ Partial Public Class TopForm
             End If
 
         Catch ex As Exception
+            MsgBox("The JEF file could not be written. " + ex.Message)
         End Try
 
     End Sub
@@ -151,6 +153,7 @@ Partial Public Class TopForm
             End If
 
         Catch ex As Exception
+            MsgBox("The VP3 file could not be written. " + ex.Message)
         End Try
 
     End Sub
@@ -399,6 +402,7 @@ Partial Public Class TopForm
             End If
 
         Catch ex As Exception
+            MsgBox("The DST file could not be written. " + ex.Message)
         End Try
 
     End Sub

@@ -40,6 +40,7 @@ Partial Public Class TopForm
             Dim FileName As String = AskFileName(New SaveFileDialog, "Brother files (*." & LCase(Format) & ")|*." & LCase(Format))
             If FileName <> "" Then Writer(MyNewCurrentDocument.MyCanvasControl.OrderGraphicByColor, FileName)
         Catch ex As Exception
+            MsgBox("The " & Format & " file could not be written. " + ex.Message)
         End Try
     End Sub
 

@@ -38,6 +38,7 @@ Partial Public Class TopForm
             Dim FileName As String = AskFileName(New SaveFileDialog, "Tajima files (*.DST)|*.DST")
             If FileName <> "" Then ExportDSTFile(MyNewCurrentDocument.MyCanvasControl.OrderGraphicByColor, FileName, False)
         Catch ex As Exception
+            MsgBox("The DST file could not be written. " + ex.Message)
         End Try
     End Sub
 
@@ -48,6 +49,7 @@ Partial Public Class TopForm
             Dim FileName As String = AskFileName(New SaveFileDialog, "Bernina (*.exp)|*.exp")
             If FileName <> "" Then ExportEXPFile(MyNewCurrentDocument.MyCanvasControl.OrderGraphicByColor, FileName, True)
         Catch ex As Exception
+            MsgBox("The EXP file could not be written. " + ex.Message)
         End Try
     End Sub
 #End Region
