@@ -10,15 +10,16 @@ Public Class VisualFileSelectionForm
     End Sub
 
     Private Sub BrowseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseButton.Click
-        Dim MyDialog As New OpenFileDialog
-        MyDialog.Title = "Open fill pattern files"
+        Using MyDialog As New OpenFileDialog
+            MyDialog.Title = "Open fill pattern files"
 
-        MyDialog.Filter = "Fill Pattern files (*.filpat)|*.filpat"
-        MyDialog.InitialDirectory = CommonApplicationDataFolderLocation & "\FillPatterns"
-        If MyDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-            FileNameTextBox.Text = MyDialog.FileName
-            UpdateDesign(FileNameTextBox.Text)
-        End If
+            MyDialog.Filter = "Fill Pattern files (*.filpat)|*.filpat"
+            MyDialog.InitialDirectory = CommonApplicationDataFolderLocation & "\FillPatterns"
+            If MyDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+                FileNameTextBox.Text = MyDialog.FileName
+                UpdateDesign(FileNameTextBox.Text)
+            End If
+        End Using
     End Sub
 
     Private Sub UpdateDialog()
@@ -58,7 +59,6 @@ Public Class VisualFileSelectionForm
             If CurrentFileNameIndex <> AppSettings.FillPatternImageName.Count Or DirectoryChanged Or LoadedDialog = False Then
                 For Each MyFileInfo In MyFiles
                     If MyFileInfo.Extension = ".filpat" Then
-                        MyImage = New Bitmap(1, 1)
                         ' GetImage sets MyImage to Nothing when the file is not cached, which
                         ' sends it to the render step below.
                         GetImage(MyFileInfo.FullName, MyImage, FoundAt)
@@ -122,6 +122,8 @@ Public Class VisualFileSelectionForm
                 LoadedDialog = True
             End If
         Catch ex As Exception
+            Label1.Text = ""
+            MsgBox(ex.Message)
 
         End Try
     End Sub
