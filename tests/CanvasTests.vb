@@ -102,4 +102,42 @@ Public Class CanvasTests
         C.UpdateUndoBuffer()
         Assert.Equal(New PointF(0, 300), G.StichLinePoints.Last)
     End Sub
+
+    <Fact>
+    Public Sub JumpAndAsDrawnGraphicsHaveOneStitchInfoPerStitch()
+        Dim C = NewCanvas()
+        Dim Shapes = {AddGraphic(C, "Jump", False, 0, 0, 100, 0, 100, 100), AddGraphic(C, "AsDrawnSingle", False, 0, 0, 100, 0, 100, 100)}
+        C.UpdateUndoBuffer()
+        For Each G In Shapes
+            Assert.Equal(G.StichLinePoints.Count, G.StitchLineInfo.Count)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SatinSideWithoutLengthGetsFiniteStitches()
+        Dim C = NewCanvas()
+        Dim G = AddGraphic(C, "Satin", False, 0, 0, 0, 40)
+        For Each Sides In {({New PointF(0, 0), New PointF(0, 0)}, {New PointF(10, 0), New PointF(10, 40)}), ({New PointF(10, 0), New PointF(10, 40)}, {New PointF(0, 0), New PointF(0, 0)})}
+            G.StichLinePoints.Clear()
+            C.ReturnPoint(Sides.Item1.ToList, Sides.Item2.ToList, G)
+            Assert.Equal(20, G.StichLinePoints.Count)
+            Assert.DoesNotContain(G.StichLinePoints, Function(P) Single.IsNaN(P.X) Or Single.IsNaN(P.Y))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub SkewedLetterIsShearedOnceThenMovedToItsPlace()
+        Dim Points As New List(Of PointF) From {New PointF(0, 10)}
+        NewCanvas().TranslateThenRotatePointArray(0, Points, New PointF(100, 100), 0, 0, 0.5, 0)
+        Assert.Equal("105,110", Pts(Points))
+    End Sub
+
+    <Fact>
+    Public Sub GraphicIsNotMadeAHoleOfItself()
+        Dim C = NewCanvas()
+        Dim G = AddGraphic(C, "Fill", True, 0, 0, 100, 0, 100, 100)
+        C.AddHoleToObject(0, 0)
+        Assert.Same(G, C.MyGraphicObjects.Single)
+        Assert.Empty(G.ChildGraphic)
+    End Sub
 End Class

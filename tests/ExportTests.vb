@@ -182,4 +182,12 @@ Public Class ExportTests
         GroupSectionList(L, New GraphicOject)
         Assert.Equal({"0 1 2 3", "1", "2"}, L.Select(Function(S) String.Join(" ", S.Columns.Select(Function(C) C.BaseColumnIndexX))))
     End Sub
+
+    <Fact>
+    Public Sub UpperCaseExtensionIsNotWrittenTwice()
+        EXPOutputModule.ExportEXPFile(Design, Path.Combine(Dir, "U.EXP"), False)
+        JEFOutput.ExportJEFFile(Design, Path.Combine(Dir, "U.JEF"))
+        PesPECOutputModule.ExportVP3File(Design, Path.Combine(Dir, "U.VP3"))
+        Assert.Equal({"U.exp", "U.jef", "U.vp3"}, Directory.GetFiles(Dir, "U.*").Select(Function(F) Path.GetFileName(F)).OrderBy(Function(F) F))
+    End Sub
 End Class

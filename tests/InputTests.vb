@@ -107,6 +107,19 @@ Public Class InputTests
     End Sub
 
     <Fact>
+    Public Sub MirrorAboutTwoPointsReflectsTheWholeGroupAcrossTheSlantedLine()
+        Dim C = NewCanvas()
+        Dim G = Line(C, True, 0, 0, 100, 100)
+        Dim Other = Line(C, True, 20, 0, 40, 10)
+        G.GroupGUID = Guid.NewGuid : Other.GroupGUID = G.GroupGUID
+        C.DrawJustObjects(True)
+        MyTopForm.MirrorCurveAboutTwoPointsMenu.PerformClick()
+        Click(C, 0, 0, 0, 0, 100, 100)
+        Assert.Equal("0,0 100,100", Pts(G.PathPoints))
+        Assert.Equal("0,20 10,40", Pts(Other.PathPoints))
+    End Sub
+
+    <Fact>
     Public Sub RotateByTwoPointsTurnsTheSelectionAsFarAsTheMouseTurned()
         Dim C = NewCanvas()
         Dim G = Line(C, True, 0, 0, 50, 0)
