@@ -113,7 +113,7 @@ Partial Public Class TopForm
         If WasCurveColumn Then CurveColumnButtonMode()
     End Sub
 
-    ''' <summary>The mode-entry template of TopForm.6.vb/7.vb: check the items, reset the steps, set the mode.</summary>
+    ''' <summary>The mode-entry template of TopForm.PointsCurves.vb and TopForm.SpaceAlignGroup.vb: check the items, reset the steps, set the mode.</summary>
     Private Sub EnterMode(ByVal Mode As String, ByVal Instruction As String, ByVal ParamArray Items() As Object)
         Try
             DeselectToolBoxes()
