@@ -96,12 +96,12 @@ Partial Public Class CanvasControl
     ''' gives (3,0).
     ''' </summary>
     Function ReturnTangentPoint(ByVal MyPointArray() As PointF) As PointF
-        Dim MyTangentMonix As Drawing2D.Matrix = New Drawing2D.Matrix
+        Dim MyTangentMatrix As Drawing2D.Matrix = New Drawing2D.Matrix
         Dim MyTangentInverseMatrix As Drawing2D.Matrix = New Drawing2D.Matrix
         ' Degrees, negated so RotateAt turns the line onto the X axis.
         Dim MySlope As Single = -Atan((MyPointArray(2).Y - MyPointArray(0).Y) / (MyPointArray(2).X - MyPointArray(0).X)) / PI * 180
-        MyTangentMonix.RotateAt(MySlope, (MyPointArray(0)))
-        MyTangentMonix.TransformPoints(MyPointArray)
+        MyTangentMatrix.RotateAt(MySlope, (MyPointArray(0)))
+        MyTangentMatrix.TransformPoints(MyPointArray)
         MyPointArray(1).Y = MyPointArray(0).Y
         MyTangentInverseMatrix.RotateAt(-MySlope, (MyPointArray(0)))
         MyTangentInverseMatrix.TransformPoints(MyPointArray)

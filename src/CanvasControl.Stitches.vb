@@ -10,9 +10,9 @@ Namespace QuadaFen
             Dim PointsInGraphic As New List(Of PointF)
             Dim TempMatrix1 As New Drawing2D.Matrix
             Dim TrueAngle As Single, StitchAngle As Single
-            Dim CuttorkCount As Integer
+            Dim CutworkCount As Integer
             Dim AcualBottomPointonX As PointF
-            Dim StartAngleGraident As Single, GradientScaling As Single
+            Dim StartAngleGradient As Single, GradientScaling As Single
             Dim MaxSegmentSize As Integer, ObjectStartX As Integer
             Dim StartSectionID As Integer
             Dim ListPoint1 As PointF
@@ -181,18 +181,18 @@ Namespace QuadaFen
 
                                     For col As Integer = 0 To Graphic.ProgHeight - 1
                                         If Graphic.MainPathFlattened.IsVisible(New PointF(row, col)) Then
-                                            If CuttorkCount <> col - 1 Then
+                                            If CutworkCount <> col - 1 Then
                                                 FloatRowValue = col + ColOffset
 
                                                 If FloatRowValue > Graphic.ProgHeight Then FloatRowValue = Graphic.ProgHeight
                                                 If FloatRowValue < 0 Then FloatRowValue = 0
                                                 Graphic.StichObjectPoints.Add(New PointF(row, FloatRowValue))
                                             End If
-                                            CuttorkCount = col
+                                            CutworkCount = col
                                         End If
                                     Next col
 
-                                    CuttorkCount = -Graphic.ProgHeight - 10
+                                    CutworkCount = -Graphic.ProgHeight - 10
                                 Next row
                         End Select
 
@@ -276,7 +276,7 @@ Namespace QuadaFen
                         ListOfPointToCreateGradient = CopyClasses.CopyClass(GradientGraphic.MainPathFlattened.PathData.Points).ToList
 
                         For CounterGradient As Integer = 1 To ListOfPointToCreateGradient.Count - 1
-                            StartAngleGraident = StartAngleGraident + (ListOfPointToCreateGradient(CounterGradient).X - ListOfPointToCreateGradient(CounterGradient - 1).X)
+                            StartAngleGradient = StartAngleGradient + (ListOfPointToCreateGradient(CounterGradient).X - ListOfPointToCreateGradient(CounterGradient - 1).X)
                             If maxValue <= -ListOfPointToCreateGradient(CounterGradient - 1).Y Then
                                 maxValue = (-ListOfPointToCreateGradient(CounterGradient - 1).Y)
                             End If
@@ -285,7 +285,7 @@ Namespace QuadaFen
                             maxValue = -ListOfPointToCreateGradient(ListOfPointToCreateGradient.Count - 1).Y
                         End If
 
-                        GradientScaling = StartAngleGraident / (BoundingBox2(2).X - BoundingBox2(1).X)
+                        GradientScaling = StartAngleGradient / (BoundingBox2(2).X - BoundingBox2(1).X)
                     End If
 
                     Dim StartPointX As Single = BoundingBox2(1).X
@@ -539,7 +539,7 @@ Namespace QuadaFen
 
                         For finishID As Integer = iGraphic To Graphic.SectionOrdering.Count - 2
 
-                            Dim solver1000 As New MazeSolverModule.MazeSolver(TheMatrix)
+                            Dim Solver As New MazeSolverModule.MazeSolver(TheMatrix)
                             Dim MyIntegerPathList As New List(Of Point)
 
                             'findout what is the last column and last row and link it to the next column and the next row
@@ -588,9 +588,9 @@ Namespace QuadaFen
                                 End If
                             End If
 
-                            solver1000.AllowDiagonals = True
+                            Solver.AllowDiagonals = True
 
-                            solver1000.GetSolvedPath(StartColumnX, StartRowY, EndColumnX, EndRowY, MyIntegerPathList)
+                            Solver.GetSolvedPath(StartColumnX, StartRowY, EndColumnX, EndRowY, MyIntegerPathList)
                             'draw from start to end of the solved path
 
                             CreateNewGraphObject()
@@ -840,8 +840,8 @@ Namespace QuadaFen
                 Dim satinDistance2 As Single = 0
                 Dim SatinPointIndex As Integer, loopCounter As Integer
                 Dim ContinuePastStitchLimit As Boolean = False
-                Dim TempGraph2333 As System.Drawing.Graphics
-                Dim BitMap222 As Bitmap
+                Dim NoOffScreenGraphics As System.Drawing.Graphics
+                Dim NoThumbNailBitMap As Bitmap
 
                 Select Case Graphic.TypeOfStichLine
                     Case "StitchPattern"
@@ -944,10 +944,10 @@ Namespace QuadaFen
                         NewGraphic2.PathNeedsUpdate = True
                         NewGraphic2.StichesNeedUpdate = True
                         NewGraphic2.TypeOfStichLine = "ObjectsChildren"
-                        TempGraph2333 = Nothing
-                        Dim boolean1234 As Boolean = False
-                        BitMap222 = Nothing
-                        DrawPathAlreadyCreated(NewGraphic2, Nothing, TempGraph2333, boolean1234, BitMap222)
+                        NoOffScreenGraphics = Nothing
+                        Dim DrawControlPoints As Boolean = False
+                        NoThumbNailBitMap = Nothing
+                        DrawPathAlreadyCreated(NewGraphic2, Nothing, NoOffScreenGraphics, DrawControlPoints, NoThumbNailBitMap)
                         For Each ChildGraphicA As GraphicOject In NewGraphic2.ChildGraphic
                             For CounterInteger As Integer = 0 To ChildGraphicA.StichLinePoints.Count - 1
 
@@ -1088,10 +1088,10 @@ Namespace QuadaFen
                             newchildcharGraphic.Hide = False
                             newchildcharGraphic.PathNeedsUpdate = True
                             newchildcharGraphic.StichesNeedUpdate = True
-                            TempGraph2333 = Nothing
+                            NoOffScreenGraphics = Nothing
                             Dim DrawPathFlag As Boolean = False
-                            BitMap222 = Nothing
-                            DrawPathAlreadyCreated(newchildcharGraphic, Nothing, TempGraph2333, DrawPathFlag, BitMap222)
+                            NoThumbNailBitMap = Nothing
+                            DrawPathAlreadyCreated(newchildcharGraphic, Nothing, NoOffScreenGraphics, DrawPathFlag, NoThumbNailBitMap)
                             SetMaxEndOffset(newchildcharGraphic)
 
                             TotalTextSpacing(CounterSelectedTextLength - 1) = newchildcharGraphic.TextEndOffset

@@ -59,8 +59,8 @@ Public Class StitchPatternControl
                             Dim FS As System.IO.FileStream
                             FS = New System.IO.FileStream(FileGraphic.StitchPatternFilename, IO.FileMode.Open, IO.FileAccess.Read)
                             Try
-                                Dim MyNewBinaryFormatter15 As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                                FileGraphic.StichObjectPoints = CType(MyNewBinaryFormatter15.Deserialize(FS), List(Of PointF))
+                                Dim MyBinaryFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                                FileGraphic.StichObjectPoints = CType(MyBinaryFormatter.Deserialize(FS), List(Of PointF))
                             Finally
                                 FS.Close()
                             End Try
@@ -119,9 +119,9 @@ Public Class StitchPatternControl
                         If NeedToUpdate = True Then
                             GetImage(MyFiles(FileCount).FullName, MyImage, FoundAt)
                             CustomFileThumbnailGrid.RowCount = ImageCount + 1
-                            Dim MyStrungs() As String
-                            MyStrungs = Split(MyFiles(FileCount).FullName, "\")
-                            CustomFileThumbnailGrid.Item(0, FoundAt).Value = MyStrungs.Last
+                            Dim MyStrings() As String
+                            MyStrings = Split(MyFiles(FileCount).FullName, "\")
+                            CustomFileThumbnailGrid.Item(0, FoundAt).Value = MyStrings.Last
                             CustomFileThumbnailGrid.Item(1, FoundAt).Value = (CopyBySerialization(MyImage))
                             ImageCount += 1
                         End If
@@ -170,8 +170,8 @@ Public Class StitchPatternControl
                     Dim FS As System.IO.FileStream
                     FS = New System.IO.FileStream(MyGraphic.StitchPatternFilename, IO.FileMode.Open, IO.FileAccess.Read)
                     Try
-                        Dim MyNewBinaryFormatter15 As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-                        MyGraphic.StichObjectPoints = CType(MyNewBinaryFormatter15.Deserialize(FS), List(Of PointF))
+                        Dim MyBinaryFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                        MyGraphic.StichObjectPoints = CType(MyBinaryFormatter.Deserialize(FS), List(Of PointF))
                     Finally
                         FS.Close()
                     End Try
