@@ -449,7 +449,7 @@ Partial Public Class CanvasControl
     ''' </summary>
     Function ReturnPoint(ByVal MyInsideCurvePoints As System.Collections.Generic.List(Of PointF), ByVal MyOutsideCurvePoints As System.Collections.Generic.List(Of PointF), ByRef Graphic As GraphicOject) As Boolean
         Dim X1, X2, Y1, Y2, Offset1X1, Offset2X1, Offset1Y1, Offset2Y1 As Single
-        Dim LineDistance1, LineDistance2, Ratio1, Ratio2 As Single
+        Dim LineDistance1, LineDistance2 As Single
         Dim OutPoint As PointF
         Dim LineCount As Integer
         For i As Integer = 0 To MyInsideCurvePoints.Count - 2
@@ -467,12 +467,8 @@ Partial Public Class CanvasControl
                 ' Single to Integer rounds to the nearest value. A segment whose longer side
                 ' rounds to zero spacings adds nothing.
                 LineCount = LineDistance1 / Graphic.SatinSpacing
-                Ratio1 = LineDistance1 / LineCount
-                Ratio2 = LineDistance2 / LineCount
             Else
                 LineCount = LineDistance2 / Graphic.SatinSpacing
-                Ratio1 = LineDistance1 / LineCount
-                Ratio2 = LineDistance2 / LineCount
             End If
             ' e stops at LineCount - 1, so a segment's end point comes from e = 0 of the next
             ' segment; the final inside point is added only for closed shapes, below.

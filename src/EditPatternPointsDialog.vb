@@ -21,9 +21,6 @@ Public Class EditPatternPointsDialog
 
     Private Sub EditPatternPointsDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim CellX As Integer = 0
-        Dim CellY As Integer = 0
-
         Me.FillPointsDataGridView.Columns.Clear()
         Me.FillPointsDataGridView.Rows.Clear()
 
@@ -51,29 +48,9 @@ Public Class EditPatternPointsDialog
 
             For Each MyPoint As PointF In MyObject.StichObjectPoints
 
-                ' CInt rounds to the nearest integer, with halves going to even (2.5 gives 2).
-                ' Points past the grid edge are clamped onto the border cell.
-                CellY = CInt(MyPoint.Y)
+                Dim Cell As System.Drawing.Point = PointCell(MyPoint)
 
-                If CellY < 0 Then
-                    CellY = 0
-                End If
-
-                If CellY > Me.FillPointsDataGridView.RowCount - 1 Then
-                    CellY = Me.FillPointsDataGridView.RowCount - 1
-                End If
-
-                CellX = CInt(MyPoint.X)
-
-                If CellX < 0 Then
-                    CellX = 0
-                End If
-
-                If CellX > Me.FillPointsDataGridView.ColumnCount - 1 Then
-                    CellX = Me.FillPointsDataGridView.ColumnCount - 1
-                End If
-
-                Me.FillPointsDataGridView.Item(CellX, CellY).Style.BackColor = System.Drawing.Color.Black
+                Me.FillPointsDataGridView.Item(Cell.X, Cell.Y).Style.BackColor = System.Drawing.Color.Black
 
             Next
 
@@ -115,11 +92,7 @@ Public Class EditPatternPointsDialog
 
         For Each MyObject As GraphicOject In MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects
 
-            Dim OldPoints As New System.Collections.Generic.List(Of PointF)
-
-            For Each MyPoint As PointF In MyObject.StichObjectPoints
-                OldPoints.Add(MyPoint)
-            Next
+            Dim OldPoints As New System.Collections.Generic.List(Of PointF)(MyObject.StichObjectPoints)
 
             With MyObject
 
@@ -165,6 +138,10 @@ Public Class EditPatternPointsDialog
 
     End Sub
 
+    ''' <summary>
+    ''' The grid cell of a point: CInt rounds to the nearest integer, with halves going to even
+    ''' (2.5 gives 2), and points past the grid edge are clamped onto the border cell.
+    ''' </summary>
     Private Function PointCell(ByVal MyPoint As PointF) As System.Drawing.Point
 
         Dim CellX As Integer = Math.Min(Math.Max(CInt(MyPoint.X), 0), Me.FillPointsDataGridView.ColumnCount - 1)

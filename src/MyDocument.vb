@@ -446,9 +446,7 @@ Public Class MyDocument
             NewChildren.Add(CopyClass(MyObject))
         Next
         Graphic.ChildGraphic.Clear()
-        For Each MyObject As GraphicOject In NewChildren
-            Graphic.ChildGraphic.Add(MyObject)
-        Next
+        Graphic.ChildGraphic.AddRange(NewChildren)
     End Sub
 
     Public Sub AddLetterFile(ByVal graphic As GraphicOject, ByVal MyLetteringText As String)
