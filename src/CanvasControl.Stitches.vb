@@ -904,7 +904,7 @@ Namespace QuadaFen
 
                             LoadObjectFileStream2 = New IO.FileStream(Graphic.LinkObjectFileName, IO.FileMode.Open, IO.FileAccess.Read)
                             Try
-                                Dim LoadMyGraphicObjects As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                                Dim LoadMyGraphicObjects As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New StoredTypesBinder}
                                 ListOfGraphicObjectsCast = CType(LoadMyGraphicObjects.Deserialize(LoadObjectFileStream2), List(Of GraphicOject))
                                 Graphic.ChildGraphic(0).ChildGraphic = CopyClasses.CopyClass(Of List(Of GraphicOject))(ListOfGraphicObjectsCast(0).ChildGraphic(0).ChildGraphic)
                             Finally

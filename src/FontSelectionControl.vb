@@ -72,7 +72,7 @@ Public Class FontSelectionControl
                                 Dim NewGraphics As New List(Of GraphicOject)
 
                                 Using FileStream As New System.IO.FileStream(MyGraphicOject.LetteringFilename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                                    Dim BinFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                                    Dim BinFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New StoredTypesBinder}
                                     NewGraphics = BinFormatter.Deserialize(FileStream)
                                     For Each MyObject In NewGraphics
                                         MyGraphicOject.ChildGraphic.Add(CopyClasses.CopyClass(MyObject))

@@ -159,7 +159,7 @@ Public Class MyDocument
                         Case "PatternFilename"
                             MyGraphic.StitchPatternFilename = MyCanvasControl.FileNameFromDialog
                             Using fs As New FileStream(MyGraphic.StitchPatternFilename, FileMode.Open, FileAccess.Read)
-                                Dim bf As New BinaryFormatter
+                                Dim bf As New BinaryFormatter With {.Binder = New StoredTypesBinder}
                                 MyGraphic.StichObjectPoints = bf.Deserialize(fs)
                             End Using
 
@@ -408,7 +408,7 @@ Public Class MyDocument
     End Sub
 
     Public Sub UpdateLetteringFilename(ByVal Graphic As GraphicOject)
-        Dim bf As New BinaryFormatter
+        Dim bf As New BinaryFormatter With {.Binder = New StoredTypesBinder}
         Dim MyGraphicObjects As New List(Of GraphicOject)
 
         Using fs As New FileStream(Graphic.LetteringFilename, FileMode.Open, FileAccess.Read)
@@ -1074,7 +1074,7 @@ Public Class MyDocument
                     End If
 
                     MyNewCurrentDocument.MyCanvasControl.CreateNewGraphObject()
-                    Dim bf As New BinaryFormatter
+                    Dim bf As New BinaryFormatter With {.Binder = New StoredTypesBinder}
                     Dim InputList As List(Of GraphicOject)
                     Using fs As New FileStream(fd.FileName, FileMode.Open, FileAccess.Read)
                         InputList = CType(bf.Deserialize(fs), List(Of GraphicOject))

@@ -222,7 +222,7 @@ Module StartUp
 
         Try
 
-            Dim Bin As New BinaryFormatter
+            Dim Bin As New BinaryFormatter With {.Binder = New StoredTypesBinder}
             Dim FS As New FileStream(FileName, FileMode.Open, FileAccess.Read)
             AppSettings = Bin.Deserialize(FS)
             FS.Close()
@@ -310,7 +310,7 @@ Module StartUp
 
         Try
 
-            Dim Bin As New BinaryFormatter
+            Dim Bin As New BinaryFormatter With {.Binder = New StoredTypesBinder}
             Dim FS As New FileStream(FileName, FileMode.Open, FileAccess.Read)
             AppSettings = Bin.Deserialize(FS)
             FS.Close()
@@ -336,7 +336,7 @@ Module StartUp
 
         Try
 
-            Dim Bin As New BinaryFormatter
+            Dim Bin As New BinaryFormatter With {.Binder = New StoredTypesBinder}
             Dim FS As New FileStream(FileName, FileMode.Open, FileAccess.Read)
             DefaultFileGraphicObject = Bin.Deserialize(FS)
             FS.Close()
@@ -353,7 +353,7 @@ Module StartUp
 
         Try
 
-            Dim Bin As New BinaryFormatter
+            Dim Bin As New BinaryFormatter With {.Binder = New StoredTypesBinder}
             Dim FS As New FileStream(FileName, FileMode.Open, FileAccess.Read)
             DefaultFileGraphicObject = Bin.Deserialize(FS)
             FS.Close()

@@ -59,7 +59,7 @@ Public Class StitchPatternControl
                             Dim FS As System.IO.FileStream
                             FS = New System.IO.FileStream(FileGraphic.StitchPatternFilename, IO.FileMode.Open, IO.FileAccess.Read)
                             Try
-                                Dim MyBinaryFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                                Dim MyBinaryFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New StoredTypesBinder}
                                 FileGraphic.StichObjectPoints = CType(MyBinaryFormatter.Deserialize(FS), List(Of PointF))
                             Finally
                                 FS.Close()
@@ -170,7 +170,7 @@ Public Class StitchPatternControl
                     Dim FS As System.IO.FileStream
                     FS = New System.IO.FileStream(MyGraphic.StitchPatternFilename, IO.FileMode.Open, IO.FileAccess.Read)
                     Try
-                        Dim MyBinaryFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+                        Dim MyBinaryFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New StoredTypesBinder}
                         MyGraphic.StichObjectPoints = CType(MyBinaryFormatter.Deserialize(FS), List(Of PointF))
                     Finally
                         FS.Close()

@@ -77,7 +77,7 @@ Partial Public Class TopForm
             'Open file
             If InStr(FileName, ".stipat") Then
                 Using FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-                    Dim MyBinaryFormatter As New BinaryFormatter
+                    Dim MyBinaryFormatter As New BinaryFormatter With {.Binder = New StoredTypesBinder}
                     MyNewCurrentDocument.MyCanvasControl.CreateNewGraphObject()
                     MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Add(MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject)
                     MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Last.PathPoints = MyBinaryFormatter.Deserialize(FileStreamer)
@@ -89,7 +89,7 @@ Partial Public Class TopForm
                 End Using
             Else
                 Using FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-                    Dim MyBinaryFormatter As New BinaryFormatter
+                    Dim MyBinaryFormatter As New BinaryFormatter With {.Binder = New StoredTypesBinder}
                     MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects = MyBinaryFormatter.Deserialize(FileStreamer)
                 End Using
                 'initialize not serializable lists
@@ -222,7 +222,7 @@ Partial Public Class TopForm
                 'Open file
                 Dim MyGraphicObjects As List(Of GraphicOject) = Nothing
                 Using FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-                    Dim MyBinaryFormatter As New BinaryFormatter
+                    Dim MyBinaryFormatter As New BinaryFormatter With {.Binder = New StoredTypesBinder}
                     MyGraphicObjects = MyBinaryFormatter.Deserialize(FileStreamer)
                 End Using
                 Dim SineCurve As GraphicOject = MyGraphicObjects(0)
@@ -248,7 +248,7 @@ Partial Public Class TopForm
                 'Open file
                 Dim MyGraphicObjects As List(Of GraphicOject) = Nothing
                 Using FileStreamer As New FileStream(FileName, FileMode.Open, FileAccess.Read)
-                    Dim MyBinaryFormatter As New BinaryFormatter
+                    Dim MyBinaryFormatter As New BinaryFormatter With {.Binder = New StoredTypesBinder}
                     MyGraphicObjects = MyBinaryFormatter.Deserialize(FileStreamer)
                 End Using
                 FillGradient = CopyClass(MyGraphicObjects(0))

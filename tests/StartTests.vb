@@ -307,4 +307,37 @@ Public Class StartTests
         Assert.Contains("QuadaFen", Text)
         Assert.Contains(GetType(TopForm).Assembly.GetName.Version.ToString, Text)
     End Sub
+
+    <Serializable>
+    Public Class Stranger
+        Public Shared Made As Integer
+        <Runtime.Serialization.OnDeserialized>
+        Private Sub Arrived(Context As Runtime.Serialization.StreamingContext)
+            Made += 1
+        End Sub
+    End Class
+
+    ' A file holding a type that the program's files never hold (here a harmless one that counts itself) fails to
+    ' load without the type being made: opened as a design, read as settings, linked to an Object, listed as lettering.
+    <Fact>
+    Public Sub LoadersMakeNoTypeThatTheProgramsFilesDoNotHold()
+        Dim F = Started()
+        Dim FileName = CommonApplicationDataFolderLocation & "\Lettering\Stranger.ewlet"
+        Directory.CreateDirectory(Path.GetDirectoryName(FileName))
+        Using S As New FileStream(FileName, FileMode.Create)
+            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(S, New List(Of Stranger) From {New Stranger})
+        End Using
+        Stranger.Made = 0
+        Try : F.OpenFile(FileName) : Catch : End Try
+        WhenOpen(Of Form)(Sub(Box) Box.Close(), Function(X) X.Modal)
+        GetDefaultsData(FileName, True)
+        Dim Linked = Line(NewCanvas(), True, 0, 0, 100, 0)
+        Linked.TypeOfStichLine = "Object" : Linked.LinkObjectToFileName = True : Linked.LinkObjectFileName = FileName
+        Try : MyNewCurrentDocument.MyCanvasControl.CreateTheStitches(Linked, Nothing) : Catch : End Try
+        Using Letters As New FontSelectionControl
+            Letters.UpdateDialog()
+        End Using
+        File.Delete(FileName)
+        Assert.Equal(0, Stranger.Made)
+    End Sub
 End Class
