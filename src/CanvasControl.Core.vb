@@ -116,7 +116,9 @@ Partial Public Class CanvasControl
         Gr.FillRectangle(New SolidBrush(AppSettings.CanvasColor), ClientRectangle)
         DrawHoopAndGrid(Gr)
         For i = 0 To MyGraphicObjects.Count - 1
-            DrawPathAlreadyCreated(MyGraphicObjects(i), If(i > 0, MyGraphicObjects(i - 1), Nothing), Gr, DrawControlPoints, Nothing)
+            ' Passed as a local: a list item given ByRef is written back into the list, which ends any For Each over it.
+            Dim G = MyGraphicObjects(i)
+            DrawPathAlreadyCreated(G, If(i > 0, MyGraphicObjects(i - 1), Nothing), Gr, DrawControlPoints, Nothing)
         Next
         If Creating IsNot Nothing Then DrawCreating(Gr, Creating)
         DrawGuides(Gr, DrawControlPoints)
@@ -496,7 +498,7 @@ Partial Public Class CanvasControl
         For i = 0 To MyGraphicObjects.Count - 1
             Dim G = MyGraphicObjects(i)
             Dim Thumb As New Bitmap(1, 1)
-            DrawPathAlreadyCreated(MyGraphicObjects(i), If(i > 0, MyGraphicObjects(i - 1), Nothing), Nothing, False, Thumb)
+            DrawPathAlreadyCreated(G, If(i > 0, MyGraphicObjects(i - 1), Nothing), Nothing, False, Thumb)
             Dim Row = Grid.Rows(Grid.Rows.Add(G.Selected, G.Hide, G.ID, New Bitmap(Thumb, 64, 64)))
             Thumb.Dispose()
             For h = 0 To Math.Min(Hoops, G.MultiHoop.Count) - 1

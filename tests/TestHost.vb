@@ -9,8 +9,9 @@ Friend Module TestHost
         Next
     End Sub
 
-    ' Runs Act once a form of type T is open (e.g. inside a modal loop), as a user would.
-    Sub WhenOpen(Of T As Form)(Act As Action(Of T), Optional Match As Func(Of T, Boolean) = Nothing)
+    ' Runs Act once a form of type T is open (e.g. inside a modal loop), as a user would; stop the timer it gives
+    ' when the form may not come.
+    Function WhenOpen(Of T As Form)(Act As Action(Of T), Optional Match As Func(Of T, Boolean) = Nothing) As System.Windows.Forms.Timer
         Dim Tick As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler Tick.Tick, Sub()
                                   Dim F = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(X) X.Visible AndAlso (Match Is Nothing OrElse Match(X)))
@@ -19,7 +20,8 @@ Friend Module TestHost
                                   Act(F)
                               End Sub
         Tick.Start()
-    End Sub
+        Return Tick
+    End Function
 
     ' Types Text into the input box titled Title once it opens, and presses OK.
     Sub Answer(Title As String, Text As String)
