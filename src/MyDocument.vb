@@ -1086,6 +1086,7 @@ Public Class MyDocument
 
                         MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Add(MyNewCurrentDocument.MyCanvasControl.MyCurrentGraphObject)
                         MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Count - 1) = CopyClass(InputList(0))
+                        MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Count - 1).InitializeNonSerialiableComponents()
                         'turn on the link object here
                         MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Count - 1).LinkObjectFileName = fd.FileName
                         MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects(MyNewCurrentDocument.MyCanvasControl.MyGraphicObjects.Count - 1).LinkObjectToFileName = True

@@ -196,23 +196,25 @@ Public Class StartTests
         Assert.Equal({New PointF(15, 75), New PointF(65, 35)}, C.MyGraphicObjects(1).PathPoints)
     End Sub
 
-    ' Save Object To File writes each selected Object to the picked file and links it, with no error.
+    ' Save Object To File writes each selected Object to the picked file and links it, with no error; Insert Object
+    ' From File adds the file's Object, linked and stitched.
     <Fact>
-    Public Sub SaveObjectToFileWritesEachSelectedObjectAndLinksIt()
+    Public Sub SaveObjectToFileLinksEachSelectedObjectAndInsertObjectFromFileStitchesIt()
         Dim F = Started(), C = NewCanvas(), FileName = Path.Combine(Path.GetTempPath, "SavedObject.stich")
         File.Delete(FileName)
+        Dim Pick = Sub(Button As String) WhenOpen(Of Form)(Sub(D)
+                                                               Dim All As Func(Of Control, IEnumerable(Of Control)) = Nothing
+                                                               All = Function(P) P.Controls.Cast(Of Control).SelectMany(Function(X) {X}.Concat(All(X)))
+                                                               All(D).OfType(Of ComboBox).First(Function(X) X.DropDownStyle = ComboBoxStyle.DropDown AndAlso X.Visible).Text = FileName
+                                                               All(D).OfType(Of Button).First(Function(X) X.Visible AndAlso X.Text.Contains(Button)).PerformClick()
+                                                           End Sub, Function(X) X.GetType.Name = "DialogForm")
         Line(C, True, 10, 20, 60, 20)
         F.MakeObject()
         C.MyGraphicObjects(0).Selected = False
         Line(C, True, 10, 80, 60, 40)
         F.MakeObject()
         C.MyGraphicObjects(0).Selected = True
-        WhenOpen(Of Form)(Sub(D)
-                              Dim All As Func(Of Control, IEnumerable(Of Control)) = Nothing
-                              All = Function(P) P.Controls.Cast(Of Control).SelectMany(Function(X) {X}.Concat(All(X)))
-                              All(D).OfType(Of ComboBox).First(Function(X) X.DropDownStyle = ComboBoxStyle.DropDown AndAlso X.Visible).Text = FileName
-                              All(D).OfType(Of Button).First(Function(X) X.Visible AndAlso X.Text.Contains("Save")).PerformClick()
-                          End Sub, Function(X) X.GetType.Name = "DialogForm")
+        Pick("Save")
         Dim Errors = 0, Closer = WhenOpen(Of Form)(Sub(Box)
                                                         Errors += 1
                                                         Box.Close()
@@ -221,8 +223,12 @@ Public Class StartTests
         Closer.Stop()
         Assert.Equal(0, Errors)
         Assert.Equal({True, True}, C.MyGraphicObjects.Select(Function(O) O.LinkObjectToFileName AndAlso O.LinkObjectFileName = FileName))
-        Assert.True(File.Exists(FileName))
+        Dim Inserted = NewCanvas()
+        Pick("Open")
+        MyNewCurrentDocument.InsertObjectFromFileButton.PerformClick()
         File.Delete(FileName)
+        Assert.Equal(FileName, Inserted.MyGraphicObjects.Single.LinkObjectFileName)
+        Assert.NotEmpty(Inserted.MyGraphicObjects.Single.StichLinePoints)
     End Sub
 
     <Fact>
